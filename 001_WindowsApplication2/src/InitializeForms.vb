@@ -72,6 +72,28 @@ Partial Module InitializeForms
         End If
     End Sub
 
+    '------------------------- FirstInitializeUserForm22 ----------------------
+    Public Sub FirstInitializeUserForm22()
+        ' Excel's events keep the lists of workbooks and sheets current; UnInitializeUserForm22
+        ' removes these same delegates.
+        compute.myEvent_WorkbookActivate = AddressOf compute.WorkbookActivate
+        compute.myEvent_WindowActivate = AddressOf compute.WindowActivate
+        compute.myEvent_WorkbookDeactivate = AddressOf compute.WorkbookDeactivate
+        compute.myEvent_WindowDeactivate = AddressOf compute.WindowDeactivate
+        compute.myEvent_SheetDeactivate = AddressOf compute.SheetDeactivate
+        compute.myEvent_SheetActivate = AddressOf compute.SheetActivate
+        compute.myEvent_SheetChange = AddressOf compute.SheetChange
+        compute.myEvent_SheetSelectionChange = AddressOf compute.SheetSelectionChange
+        AddHandler compute.xlApp.WorkbookActivate, compute.myEvent_WorkbookActivate
+        AddHandler compute.xlApp.WindowActivate, compute.myEvent_WindowActivate
+        AddHandler compute.xlApp.WorkbookDeactivate, compute.myEvent_WorkbookDeactivate
+        AddHandler compute.xlApp.WindowDeactivate, compute.myEvent_WindowDeactivate
+        AddHandler compute.xlApp.SheetDeactivate, compute.myEvent_SheetDeactivate
+        AddHandler compute.xlApp.SheetActivate, compute.myEvent_SheetActivate
+        AddHandler compute.xlApp.SheetChange, compute.myEvent_SheetChange
+        AddHandler compute.xlApp.SheetSelectionChange, compute.myEvent_SheetSelectionChange
+    End Sub
+
     '--------------------------- InitializeUserForm22 -------------------------
     Public Sub InitializeUserForm22()
         compute.uf22.CommandButtonNext.Focus()
@@ -116,6 +138,12 @@ Partial Module InitializeForms
         RemoveHandler compute.xlApp.SheetActivate, compute.myEvent_SheetActivate
         RemoveHandler compute.xlApp.SheetChange, compute.myEvent_SheetChange
         RemoveHandler compute.xlApp.SheetSelectionChange, compute.myEvent_SheetSelectionChange
+    End Sub
+
+    '------------------------- FirstInitializeUserForm3 -----------------------
+    Public Sub FirstInitializeUserForm3()
+        ' The same handlers as for UserForm22; UnInitializeUserForm3 removes them.
+        FirstInitializeUserForm22()
     End Sub
 
     '--------------------------- InitializeUserForm3 --------------------------
@@ -581,6 +609,13 @@ Partial Module InitializeForms
         End If
     End Sub
 
+
+    Public Sub FirstInitializeUserForm8()
+        compute.myEvent_SheetChange = AddressOf compute.SheetChange
+        compute.myEvent_SheetSelectionChangeForUF8 = AddressOf compute.SheetSelectionChangeForUF8
+        AddHandler compute.xlApp.SheetChange, compute.myEvent_SheetChange
+        AddHandler compute.xlApp.SheetSelectionChange, compute.myEvent_SheetSelectionChangeForUF8
+    End Sub
 
     Public Sub UnInitializeUserForm8()
         RemoveHandler compute.xlApp.SheetChange, compute.myEvent_SheetChange

@@ -31,12 +31,12 @@ Public Class UserForm13
         ' Controls 0 and 1 are the two buttons added in InitializeComponent, so values are read
         ' from index 2 on, taking every second control.
         For i = 2 To uf13.Controls.Count - 1 Step 2
-            If IsNumeric(uf13.Controls(i).Text) Then
+            If IsNumeric(uf13.Controls(CInt(i)).Text) Then
                 k = k + 1
                 If ItIsRL Then
-                    RLInIndexes(j) = uf13.Controls(i).Text
+                    RLInIndexes(j) = uf13.Controls(CInt(i)).Text
                 Else
-                    EDYInFactors(j) = uf13.Controls(i).Text
+                    EDYInFactors(j) = uf13.Controls(CInt(i)).Text
                 End If
             Else
                 ' Blank or non-numeric text is stored as -1 to mark the item as missing.

@@ -14,7 +14,7 @@ Public Class UserForm14
         ' Only every second control from countControlsInClearForm onward is a value ListBox, so
         ' this steps by 2 and casts each one.
         For i = countControlsInClearForm To uf14.Controls.Count - 1 Step 2
-            CType(uf14.Controls(i), ListBox).ClearSelected()
+            CType(uf14.Controls(CInt(i)), ListBox).ClearSelected()
         Next i
 
         uf14.ListBoxGroups.Items.Clear()
@@ -163,7 +163,7 @@ Public Class UserForm14
 
         InitRangeOfGroups()
         For i = countControlsInClearForm To uf14.Controls.Count - 1 Step 2
-            CType(uf14.Controls(i), ListBox).ClearSelected()
+            CType(uf14.Controls(CInt(i)), ListBox).ClearSelected()
         Next i
 
         uf14.ListBoxGroups.Items.Clear()
@@ -201,7 +201,7 @@ Public Class UserForm14
 
         Dim i As Long
         For i = countControlsInClearForm To uf14.Controls.Count - 1 Step 2
-            selectedItemsCounter = selectedItemsCounter + CType(uf14.Controls(i), ListBox).SelectedItems.Count
+            selectedItemsCounter = selectedItemsCounter + CType(uf14.Controls(CInt(i)), ListBox).SelectedItems.Count
         Next i
 
         ' At least one value must be picked in some column.
@@ -221,7 +221,7 @@ Public Class UserForm14
         For i = countControlsInClearForm To uf14.Controls.Count - 1 Step 2
 
             Dim ss As Windows.Forms.ListBox.SelectedObjectCollection
-            ss = CType(uf14.Controls(i), ListBox).SelectedItems
+            ss = CType(uf14.Controls(CInt(i)), ListBox).SelectedItems
             Dim temp() As Object = New Object(0) {}
             Dim temp4() As Long = New Long(0) {}
 
@@ -257,7 +257,7 @@ Public Class UserForm14
         uf14.TextBoxNameOfGroup.Focus()
 
         For i = countControlsInClearForm To uf14.Controls.Count - 1 Step 2
-            CType(uf14.Controls(i), ListBox).ClearSelected()
+            CType(uf14.Controls(CInt(i)), ListBox).ClearSelected()
 
         Next i
 

@@ -320,7 +320,7 @@ Public Class UserForm4_7
                 NewWSWithDataForLame.paste()
 
             End If
-            Compute()
+            c()
         End If
     End Sub
 #End Region

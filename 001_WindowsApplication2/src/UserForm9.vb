@@ -10,7 +10,7 @@ Public Class UserForm9
         ' Only every second control from countControlsInClearForm on is cast to ListBox, so each
         ' added pair must keep its list box first.
         For t = Me.countControlsInClearForm To compute.uf9.Controls.Count - 1 Step 2
-            CType(compute.uf9.Controls(t), ListBox).ClearSelected()
+            CType(compute.uf9.Controls(CInt(t)), ListBox).ClearSelected()
         Next
         compute.uf9.Hide()
         compute.uf7.Show()
@@ -33,7 +33,7 @@ Public Class UserForm9
         Dim size() As Long
 
         For t = Me.countControlsInClearForm To compute.uf9.Controls.Count - 1 Step 2
-            so = CType(compute.uf9.Controls(t), ListBox).SelectedItems
+            so = CType(compute.uf9.Controls(CInt(t)), ListBox).SelectedItems
             ReDim arr(0)
             ReDim size(0)
 
@@ -60,7 +60,7 @@ Public Class UserForm9
 
         ' Selections are cleared only after being copied, so the next showing starts empty.
         For t = Me.countControlsInClearForm To compute.uf9.Controls.Count - 1 Step 2
-            CType(compute.uf9.Controls(t), ListBox).ClearSelected()
+            CType(compute.uf9.Controls(CInt(t)), ListBox).ClearSelected()
         Next
 
         compute.InitRangeOfMark()
@@ -76,7 +76,7 @@ Public Class UserForm9
         compute.uf9.AutoScrollPosition = New System.Drawing.Point(compute.uf9.AutoScrollPosition.X, compute.uf9.AutoScrollPosition.Y)
 
         For i = 0 To compute.uf9.Controls.Count - 1
-            c = compute.uf9.Controls(i)
+            c = compute.uf9.Controls(CInt(i))
         Next
 
     End Sub

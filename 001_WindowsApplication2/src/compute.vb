@@ -293,7 +293,7 @@ Partial Module compute
         badcell = SetBadCells(IDOfData, errorcell_)
 
         If badcell Is Nothing Then
-            SetAllIgnoreBadCells(IDOfData)
+            SetAllIgnoreBadCells(IDOfData, Nothing)
         Else
             ' The upper bound is Count - 1, so there is one flag per bad cell, indexed from 0.
             ' IsBadCellByNum reads it as numcell - 1.

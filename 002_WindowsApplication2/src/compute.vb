@@ -1,10 +1,9 @@
 Module compute
-    Public uf1 As New UserForm1
-    Public uf22 As New UserForm22
     Public test As Int64
     Public Sub main()
-        ' Closing this form, not UserForm1, ends the message loop.
-        Application.Run(uf22)
+        ' UserForm1 is the first screen; its Load runs Initialize, which creates Excel. Ending the
+        ' program goes through Application.Exit, since its own close is cancelled.
+        Application.Run(uf1)
     End Sub
 
 End Module
