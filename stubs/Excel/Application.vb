@@ -125,7 +125,7 @@ Namespace Microsoft.Office.Interop.Excel
                 If TypeOf Cell1 Is String Then Throw XlRange.Unsupported("Application.Range by address")
                 Dim blocks = CType(Cell1, XlRange).Blocks.ToList()
                 If Not XlRange.Omitted(Cell2) Then blocks.AddRange(CType(Cell2, XlRange).Blocks)
-                Return New XlRange(Cell1.Sheet, blocks.Min(Function(b) b.R1), blocks.Min(Function(b) b.C1), blocks.Max(Function(b) b.R2), blocks.Max(Function(b) b.C2))
+                Return New XlRange(CType(Cell1, XlRange).Sheet, blocks.Min(Function(b) b.R1), blocks.Min(Function(b) b.C1), blocks.Max(Function(b) b.R2), blocks.Max(Function(b) b.C2))
             End Get
         End Property
 

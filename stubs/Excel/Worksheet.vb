@@ -124,7 +124,7 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>By 1-based position or by name.</summary>
         Default Public ReadOnly Property Item(Index As Object) As Object
             Get
-                If TypeOf Index Is String Then Return Book.SheetList.First(Function(s) s.Name.Equals(Index, StringComparison.OrdinalIgnoreCase))
+                If TypeOf Index Is String Then Return Book.SheetList.First(Function(s) String.Equals(s.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
                 Return Book.SheetList(CInt(Index) - 1)
             End Get
         End Property

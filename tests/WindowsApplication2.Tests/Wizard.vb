@@ -1,0 +1,62 @@
+Imports System.Reflection
+
+''' <summary>
+''' Drives the program as a user does: the first screen, a workbook opened through "Далее", cells
+''' selected in Excel's window and the buttons of the wizard's screens.
+''' </summary>
+Module Wizard
+    Public ReadOnly DataFile As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "borders.xlsx")
+
+    ''' <summary>Shows UserForm1, whose Load runs Initialize, as the program's main does.</summary>
+    Public Sub Start()
+        compute.uf1.Show()
+        compute.Initialize()
+    End Sub
+
+    ''' <summary>From a fresh start, "Далее" and the test workbook: UserForm7_10 comes up on it.</summary>
+    Public Function OpenData() As Excel.Worksheet
+        Start()
+        compute.uf7_10.sheetForResults = Nothing
+        compute.uf7_10.sheetForDataOfResults = Nothing
+        compute.xlApp.NextOpenFilename = DataFile
+        compute.uf1.CommandButtonNext.PerformClick()
+        Return compute.xlApp.ActiveSheet
+    End Function
+
+    ''' <summary>Selects cells as the user does in Excel's window: a1 such as "A2:B21", blocks joined by ",".</summary>
+    Public Sub SelectCells(sheet As Excel.Worksheet, address As String)
+        Dim selection As Excel.Range = Nothing
+        For Each block In address.Split(","c)
+            Dim corners = block.Split(":"c)
+            Dim part = compute.xlApp.Range(Cell(sheet, corners(0)), Cell(sheet, corners(corners.Length - 1)))
+            selection = If(selection Is Nothing, part, compute.xlApp.Union(selection, part))
+        Next
+        selection.Select()
+    End Sub
+
+    Private Function Cell(sheet As Excel.Worksheet, a1 As String) As Excel.Range
+        Return sheet.Cells(CInt(a1.Substring(1)), Asc(a1(0)) - Asc("A") + 1)
+    End Function
+
+    ''' <summary>A mouse click on a button, check box or radio button, through its own OnClick.</summary>
+    Public Sub Click(control As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Runs action, answers every message box it shows with answer, and returns their texts.</summary>
+    Public Function Answering(answer As DialogResult, action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Using watch As New Timer With {.Interval = 50}
+            AddHandler watch.Tick,
+                Sub()
+                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible).ToList()
+                        texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
+                        box.DialogResult = answer
+                    Next
+                End Sub
+            watch.Start()
+            action()
+        End Using
+        Return texts
+    End Function
+End Module
