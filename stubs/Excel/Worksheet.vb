@@ -219,9 +219,8 @@ Namespace Microsoft.Office.Interop.Excel
         End Function
 
         Friend Function ColumnWidth(column As Integer) As Double
-            Dim width As Double = 8.43
-            Widths.TryGetValue(column, width)
-            Return width
+            Dim width As Double
+            Return If(Widths.TryGetValue(column, width), width, 8.43)
         End Function
 
         Friend Function ColumnPoints(column As Integer) As Double
