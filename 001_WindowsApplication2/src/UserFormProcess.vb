@@ -10,7 +10,8 @@ Public Class UserFormProcess
     Public numStages As Long
 
     Private Sub CommandButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandButtonCancel.Click
-
+        ' comp() sees the flag at its next check and asks whether to stop.
+        BreakCompute = True
     End Sub
 
     Private Sub ProgressBarProcentOfComplete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProgressBarProcentOfComplete.Click

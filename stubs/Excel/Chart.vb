@@ -21,7 +21,7 @@ Namespace Microsoft.Office.Interop.Excel
             Dim columns As New List(Of Range)
             For i = 1 To Source.Areas.Count
                 For j = 1 To Source.Areas(i).Columns.Count
-                    columns.Add(Source.Areas(i).Columns(j))
+                    columns.Add(Source.Areas(i).Columns(j).Cells)
                 Next
             Next
             For Each column In columns.Skip(1)

@@ -1,39 +1,71 @@
 Public Class SearchTests
+    Private Shared Function Row(sheet As Excel.Worksheet, r As Integer, columns As Integer) As Object()
+        Return Enumerable.Range(1, columns).Select(Function(c) sheet.Cells(r, c).Value).ToArray()
+    End Function
+
     <Fact>
-    Public Sub FullRun()
+    Public Sub AllThreeModesWriteTheDataAndOneRowPerPairAndModeThenASecondRunAppends()
         Dim sheet = OpenData()
-        Assert.Equal("Данные", sheet.Name)
-        SelectCells(sheet, "A2:B21")
-        Click(compute.uf7_10.CommandButtonSelectIndexes)
-        SelectCells(sheet, "C2:D21")
-        Click(compute.uf7_10.CoomandButtonSelectFactors)
-        SelectCells(sheet, "A1:D1")
-        Click(compute.uf7_10.CommandButtonSelectNames)
-        Click(compute.uf7_10.CheckBoxComputeRL)
-        Click(compute.uf7_10.CheckBoxComputeEDY)
-        Click(compute.uf7_10.CheckBoxComputeAll)
-        Click(compute.uf7_10.CommandButtonBordersForRL)
-        compute.uf13.Controls(2).Text = "10"
-        compute.uf13.Controls(4).Text = "20"
-        Click(compute.uf13.CommandButtonOK)
-        Click(compute.uf7_10.CommandButtonBordersForEDY)
-        compute.uf13.Controls(2).Text = "10"
-        compute.uf13.Controls(4).Text = "20"
-        Click(compute.uf13.CommandButtonOK)
-        Assert.True(compute.uf7_10.CommandButtonOK.Enabled)
-        Dim texts = Answering(DialogResult.OK, Sub()
-                                                   Click(compute.uf7_10.CommandButtonOK)
-                                                   compute.timerForAlg3_Tick_1(Nothing, EventArgs.Empty)
-                                               End Sub)
-        Assert.Empty(texts)
-        Dim results As Excel.Worksheet = compute.xlApp.Worksheets("Результаты")
+        Dim form = compute.uf7_10
+        ChooseRanges(sheet, "A2:B21", "C2:D21", "A1:D1")
+        Click(form.CheckBoxComputeRL)
+        EnterBorders(form.CommandButtonBordersForRL, "10", "20")
+        Click(form.CheckBoxComputeEDY)
+        EnterBorders(form.CommandButtonBordersForEDY, "10", "20")
+        Click(form.CheckBoxComputeAll)
+        Assert.Empty(Confirm())
+        Assert.True(form.Visible)
+        Assert.Equal({"Данные", "Результаты", "_", "Прочее"}, Enumerable.Range(1, 4).Select(Function(i) compute.xlApp.Worksheets(i).Name))
         Dim data As Excel.Worksheet = compute.xlApp.Worksheets("_")
-        For r = 1 To 400
-            Dim line = ""
-            For col = 1 To 25
-                line &= CStr(results.Cells(r, col).Value) & " | "
-            Next
-            If results.Cells(r, 1).Value IsNot Nothing Then Console.WriteLine(r & ": " & line.Replace(vbLf, " "))
-        Next
+        Assert.Equal({"Фактор В", "Фактор Г", "Индекс А", "Индекс Б"}, Row(data, 2, 4))
+        Assert.Equal({20.0, 38.0, 1.0, 2.0}, Row(data, 3, 4))
+        Dim results As Excel.Worksheet = compute.xlApp.Worksheets("Результаты")
+        Assert.StartsWith("Столбец ", CStr(results.Cells(1, 1).Value))
+        ' КЧ of index А from ЭДУ 10 of factor В: factor <= 10 exactly where index >= 11, so the
+        ' lower border is 10 with accuracy 1; ЭБГ is the index maximum, 20.
+        Assert.Equal({"Индекс А", "Фактор В", Nothing, 10.0}, Row(results, 2, 4))
+        Assert.Equal(10.0, results.Cells(2, 8).Value)
+        Assert.Equal(1.0, results.Cells(2, 11).Value)
+        Assert.Equal(20.0, results.Cells(2, 22).Value)
+        Dim filled = Enumerable.Range(2, 400).Where(Function(r) results.Cells(r, 1).Value IsNot Nothing).ToList()
+        Assert.Equal(12, filled.Count)
+        Dim frame = results.DrawingObjects(1)
+        Assert.Equal(results.Cells(3, 1).Top, frame.Top)
+        Assert.Equal(Excel.XlChartType.xlXYScatter, frame.Chart.ChartType)
+        Assert.Equal(20, frame.Chart.SeriesCollection(1).Values.Count)
+
+        Assert.Empty(Confirm())
+        Dim again = Enumerable.Range(filled.Last() + 1, 800).Where(Function(r) results.Cells(r, 1).Value IsNot Nothing).ToList()
+        Assert.Equal(13, again.Count)
+        Assert.StartsWith("Столбец ", CStr(results.Cells(again(0), 1).Value))
+        Assert.Equal(Row(results, 2, 25), Row(results, again(1), 25))
+    End Sub
+
+    <Fact>
+    Public Sub ColumnsOfUnequalLengthAreRefusedAndTheFormComesBack()
+        Dim sheet = OpenData()
+        Dim form = compute.uf7_10
+        ChooseRanges(sheet, "A2:A21", "C2:C20")
+        Click(form.CheckBoxComputeAll)
+        Assert.Equal({"Данные не пригодны для вычислений! Длина столбца 1 не равна длине столбца 3!"}, Confirm())
+        Assert.True(form.Visible)
+        Assert.False(compute.ufp.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub RangesOnDifferentSheetsAreRefused()
+        Dim sheet = OpenData()
+        Dim form = compute.uf7_10
+        ChooseRanges(sheet, "A2:A21", "C2:C21")
+        Click(form.CheckBoxComputeAll)
+        Dim other As Excel.Worksheet = compute.xlApp.Worksheets("Прочее")
+        other.Activate()
+        SelectCells(other, "A1:B1")
+        Click(form.CommandButtonSelectNames)
+        Assert.Equal({"Названия должны находиться на одном листе с индексами и факторами!"}, Answering(DialogResult.OK, Sub() Click(form.CommandButtonOK)))
+        SelectCells(other, "A1:A2")
+        Click(form.CoomandButtonSelectFactors)
+        Assert.Equal({"Индексы и факторы должны быть на одном листе!"}, Answering(DialogResult.OK, Sub() Click(form.CommandButtonOK)))
+        Assert.Null(form.sheetForResults)
     End Sub
 End Class

@@ -7,4 +7,23 @@ Public Class StartTests
         Assert.Same(compute.uf13, compute.Forms(compute.Forms_.UserForm13_))
         Assert.Equal("Task 3_3", compute.uf1.Text)
     End Sub
+
+    <Fact>
+    Public Sub DalееWithACancelledFileDialogReturnsToTheFirstScreen()
+        Start()
+        compute.xlApp.NextOpenFilename = False
+        compute.uf1.CommandButtonNext.PerformClick()
+        Assert.True(compute.uf1.Visible)
+        Assert.Equal(0, compute.xlApp.Workbooks.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ExitAndTheCloseBoxAskTheQuitQuestionAndNoKeepsTheScreen()
+        Start()
+        Assert.Equal({"Вы действительно хотите завершить работу с приложением?"}, Answering(DialogResult.No, Sub() Click(compute.uf1.CommandButtonCancel)))
+        Assert.True(compute.uf1.Visible)
+        OpenData()
+        Assert.Equal({"Вы действительно хотите завершить" & vbCrLf & "работу с приложением?"}, Answering(DialogResult.No, Sub() compute.uf7_10.Close()))
+        Assert.True(compute.uf7_10.Visible)
+    End Sub
 End Class

@@ -20,7 +20,47 @@ Module Wizard
         compute.uf7_10.sheetForDataOfResults = Nothing
         compute.xlApp.NextOpenFilename = DataFile
         compute.uf1.CommandButtonNext.PerformClick()
+        Dim form = compute.uf7_10
+        For Each box In {form.CheckBoxComputeRL, form.CheckBoxComputeEDY, form.CheckBoxComputeAll}
+            If box.Checked Then Click(box)
+        Next
+        For Each choice In {form.RadioButtonDefaultAlpha, form.RadioButtonDefaultBeta, form.RadioButtonWitoutDensity}
+            Click(choice)
+        Next
         Return compute.xlApp.ActiveSheet
+    End Function
+
+    ''' <summary>Selects and takes the index, factor and (unless Nothing) name ranges on UserForm7_10.</summary>
+    Public Sub ChooseRanges(sheet As Excel.Worksheet, indexes As String, factors As String, Optional names As String = Nothing)
+        SelectCells(sheet, indexes)
+        Click(compute.uf7_10.CommandButtonSelectIndexes)
+        SelectCells(sheet, factors)
+        Click(compute.uf7_10.CoomandButtonSelectFactors)
+        If names IsNot Nothing Then
+            SelectCells(sheet, names)
+            Click(compute.uf7_10.CommandButtonSelectNames)
+        End If
+    End Sub
+
+    ''' <summary>"Задать" opens UserForm13; its fields get values, then "Принять".</summary>
+    Public Sub EnterBorders(button As Button, ParamArray values As String())
+        Click(button)
+        For i = 0 To values.Length - 1
+            compute.uf13.Controls(2 + 2 * i).Text = values(i)
+        Next
+        Click(compute.uf13.CommandButtonOK)
+    End Sub
+
+    ''' <summary>"Подтвердить", then the program's own timer runs the search; returns the messages shown.</summary>
+    Public Function Confirm() As List(Of String)
+        Return Answering(DialogResult.OK,
+            Sub()
+                Click(compute.uf7_10.CommandButtonOK)
+                Dim deadline = Date.Now.AddMinutes(2)
+                While compute.timerForAlg3 IsNot Nothing AndAlso Date.Now < deadline
+                    Application.DoEvents()
+                End While
+            End Sub)
     End Function
 
     ''' <summary>Selects cells as the user does in Excel's window: a1 such as "A2:B21", blocks joined by ",".</summary>
