@@ -30,7 +30,7 @@ Namespace Microsoft.Office.Interop.Excel
             Using stream = IO.File.Open(FileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
                 Using reader = If(csv, ExcelDataReader.ExcelReaderFactory.CreateCsvReader(stream), ExcelDataReader.ExcelReaderFactory.CreateReader(stream))
                     Do
-                        Dim sheet = book.AddSheet(book.SheetList.Count, reader.Name)
+                        Dim sheet = book.AddSheet(book.SheetList.Count, If(String.IsNullOrEmpty(reader.Name), IO.Path.GetFileNameWithoutExtension(FileName), reader.Name))
                         Dim r = 0
                         While reader.Read()
                             r += 1
