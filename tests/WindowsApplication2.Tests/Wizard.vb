@@ -7,7 +7,7 @@ Imports System.Reflection
 Module Wizard
     Public ReadOnly DataFile As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "borders.xlsx")
 
-    ''' <summary>Shows UserForm1, whose Load runs Initialize, as the program's main does.</summary>
+    ''' <summary>UserForm1 on screen, as main leaves it, with a fresh Excel from Initialize.</summary>
     Public Sub Start()
         compute.uf1.Show()
         compute.Initialize()
