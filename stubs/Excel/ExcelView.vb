@@ -13,6 +13,7 @@ Namespace Microsoft.Office.Interop.Excel
             .AllowUserToAddRows = False, .MultiSelect = True, .SelectionMode = DataGridViewSelectionMode.CellSelect, .RowHeadersWidth = 60}
         Private ReadOnly Ticker As New Timer With {.Interval = 250}
         Private Shown As Worksheet
+        Private ShownSelection As Range
         Private Syncing As Boolean
         Friend Dirty As Boolean = True
 
@@ -29,7 +30,7 @@ Namespace Microsoft.Office.Interop.Excel
             Ticker.Start()
         End Sub
 
-        ''' <summary>Shows what the program changed: workbook, sheets, active sheet, values, widths.</summary>
+        ''' <summary>Shows what the program changed: workbook, sheets, active sheet, values, widths, selection.</summary>
         Private Sub Follow(sender As Object, e As EventArgs)
             If Not Dirty OrElse App.Book Is Nothing Then Return
             Dirty = False
@@ -58,6 +59,17 @@ Namespace Microsoft.Office.Interop.Excel
             For r = 0 To Grid.RowCount - 1
                 Grid.Rows(r).HeaderCell.Value = CStr(r + 1)
             Next
+            If Shown.Selected IsNot ShownSelection Then
+                ShownSelection = Shown.Selected
+                Grid.ClearSelection()
+                For Each a In ShownSelection.Blocks
+                    For r = a.R1 To Math.Min(a.R2, Grid.RowCount)
+                        For c = a.C1 To Math.Min(a.C2, Grid.ColumnCount)
+                            Grid(c - 1, r - 1).Selected = True
+                        Next
+                    Next
+                Next
+            End If
             Grid.Invalidate()
             Syncing = False
         End Sub
@@ -77,6 +89,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Next
             Next
             App.UserSelected(New Range(Shown, Application.Merge(runs)))
+            ShownSelection = Shown.Selected
         End Sub
     End Class
 End Namespace
