@@ -162,7 +162,9 @@ Namespace Microsoft.Office.Interop.Excel
     Public Class Worksheet
         Friend ReadOnly Book As Workbook
         Private SheetName As String
+        ''' <summary>Values by row * Stride + column.</summary>
         Private ReadOnly Data As New Dictionary(Of Long, Object)
+        Private Const Stride As Long = Range.MaxColumn + 1
         Friend ReadOnly Widths As New Dictionary(Of Integer, Double)
         Friend ReadOnly Charts As New DrawingObjects()
         Friend Selected, ActiveCell As Range
@@ -185,13 +187,13 @@ Namespace Microsoft.Office.Interop.Excel
 
         Friend Function GetCell(row As Integer, column As Integer) As Object
             Dim value As Object = Nothing
-            Data.TryGetValue(CLng(row) * Range.MaxColumn + column, value)
+            Data.TryGetValue(CLng(row) * Stride + column, value)
             Return value
         End Function
 
         ''' <summary>Keeps a value as it comes; Nothing or "" empties the cell.</summary>
         Friend Sub Store(row As Integer, column As Integer, value As Object)
-            Dim key = CLng(row) * Range.MaxColumn + column
+            Dim key = CLng(row) * Stride + column
             If value Is Nothing OrElse TypeOf value Is DBNull OrElse (TypeOf value Is String AndAlso CStr(value) = "") Then
                 Data.Remove(key)
             Else
@@ -213,8 +215,8 @@ Namespace Microsoft.Office.Interop.Excel
 
         Friend Function UsedBounds() As Rect
             If Data.Count = 0 Then Return New Rect(1, 1, 1, 1)
-            Dim rows = Data.Keys.Select(Function(k) CInt(k \ Range.MaxColumn))
-            Dim columns = Data.Keys.Select(Function(k) CInt(k Mod Range.MaxColumn))
+            Dim rows = Data.Keys.Select(Function(k) CInt(k \ Stride))
+            Dim columns = Data.Keys.Select(Function(k) CInt(k Mod Stride))
             Return New Rect(rows.Min(), columns.Min(), rows.Max(), columns.Max())
         End Function
 
