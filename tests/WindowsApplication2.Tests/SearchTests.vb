@@ -42,6 +42,25 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub DensityAndBothBordersAddTheDensityColumnsAndFindABand()
+        Dim sheet = OpenData()
+        Dim form = compute.uf7_10
+        ChooseRanges(sheet, "A2:A21", "C2:C21", "A1:D1")
+        Click(form.CheckBoxComputeRL)
+        EnterBorders(form.CommandButtonBordersForRL, "10")
+        form.ComboBoxRLBorders.SelectedIndex = 2
+        Click(form.RadioButtonWithDensity)
+        Assert.Empty(Confirm())
+        Dim results As Excel.Worksheet = compute.xlApp.Worksheets("Результаты")
+        Assert.Equal("Результирующая " & vbLf & "плотность", results.Cells(1, 11).Value)
+        Assert.Equal("Плотность " & vbLf & "для индекса", results.Cells(1, 22).Value)
+        Assert.Equal("ЭБГ для " & vbLf & "индекса", results.Cells(1, 24).Value)
+        Assert.Equal({"Индекс А", "Фактор В", Nothing, 10.0}, Row(results, 2, 4))
+        Assert.True(results.Cells(2, 7).Value > results.Cells(2, 8).Value)
+        Assert.Equal(20.0, results.Cells(2, 24).Value)
+    End Sub
+
+    <Fact>
     Public Sub ColumnsOfUnequalLengthAreRefusedAndTheFormComesBack()
         Dim sheet = OpenData()
         Dim form = compute.uf7_10
