@@ -109,10 +109,9 @@ Namespace Microsoft.Office.Interop.Excel
         Public Property Text As String
     End Class
 
+    ''' <summary>Nothing is drawn, so there are no legend entries to clear.</summary>
     Public Class Legend
-        Public Property Cleared As Boolean
         Public Function Clear() As Object
-            Cleared = True
             Return True
         End Function
     End Class
