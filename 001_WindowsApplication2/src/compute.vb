@@ -214,9 +214,10 @@ Partial Module compute
 
     Public Sub UnloadAllFormsExcept(ByVal form As Forms_)
         Dim i As Integer
-        For i = 0 To CInt(i = CountForms)
+        For i = 0 To CountForms - 1
             If i = form Then
-            Else
+            ElseIf Not Forms(i) Is Nothing Then
+                Forms(i).Dispose()
             End If
         Next
         If Not xlApp2 Is Nothing Then
