@@ -61,6 +61,8 @@ Namespace Microsoft.Office.Interop.Excel
             Next
             If Shown.Selected IsNot ShownSelection Then
                 ShownSelection = Shown.Selected
+                ' As Excel does, the selection's first cell comes into view.
+                Grid.CurrentCell = Grid(Math.Min(ShownSelection.Blocks(0).C1, Grid.ColumnCount) - 1, Math.Min(ShownSelection.Blocks(0).R1, Grid.RowCount) - 1)
                 Grid.ClearSelection()
                 For Each a In ShownSelection.Blocks
                     For r = a.R1 To Math.Min(a.R2, Grid.RowCount)
