@@ -487,6 +487,10 @@ Partial Module compute
                         borderUp = findBorderMethod_2in1(uf7_10.MethodForComputeBorders, aOutput, dOutput, 0, 1, kMinMaxCorrect, 2, edy, rezPloth, uf7_10.sheetForDataOfResults, numRowForIndexInData, index, polnotaDown, polnotaInside, polnotaUp, accuracyForIndex, 1, indexRLup, indexRLdown)
                     Else
                         borderUp = findBorderMethod1(uf7_10.MethodForComputeBorders, aOutput, dOutput, 0, 1, kMinMaxCorrect, 2, edy, rezPloth, uf7_10.sheetForDataOfResults, numRowForIndexInData, index, polnotaForIndex, accuracyForIndex, zeroFillingIsBug)
+                        ' The one-sided search gives this pair's up (0) or down (1) bound; the other
+                        ' stays 0, which FullPolnota takes as not given.
+                        indexRLup = If(uf7_10.ComboBoxRLBorders.SelectedIndex = 0, borderUp, 0)
+                        indexRLdown = If(uf7_10.ComboBoxRLBorders.SelectedIndex = 1, borderUp, 0)
                     End If
 
                     lastRowForDataForResult = numRowForIndexInData
@@ -732,6 +736,8 @@ Partial Module compute
                         borderUp = findBorderMethod_2in1(uf7_10.MethodForComputeBorders, aOutput, dOutput, 1, 0, kMinMaxCorrect, 2, rl, rezPloth, uf7_10.sheetForDataOfResults, numRowForIndexInData, index, polnotaDown, polnotaInside, polnotaUp, accuracyForFactor, 2, indexRLup, indexRLdown)
                     Else
                         borderUp = findBorderMethod1(uf7_10.MethodForComputeBorders, aOutput, dOutput, 1, 0, kMinMaxCorrect, 2, rl, rezPloth, uf7_10.sheetForDataOfResults, numRowForIndexInData, index, polnotaForFactor, accuracyForFactor, zeroFillingIsBug)
+                        indexRLup = If(uf7_10.ComboBoxEDYBorders.SelectedIndex = 0, borderUp, 0)
+                        indexRLdown = If(uf7_10.ComboBoxEDYBorders.SelectedIndex = 1, borderUp, 0)
                     End If
 
                     lastRowForDataForResult = numRowForIndexInData
@@ -1163,12 +1169,12 @@ Partial Module compute
                             sheetForResults.Cells(uf7_10.firstEmptyRow, columnDensityFactor).value = rezPlothFactor
                         End If
 
-                        If columnResultantDensity <> 0 Then
-                            sheetForResults.Cells(uf7_10.firstEmptyRow, columnResultantDensity).value = plotnostIndex
+                        If columnResultantDensity <> 0 And rezPlothIndex <> NO_VALUE Then
+                            sheetForResults.Cells(uf7_10.firstEmptyRow, columnResultantDensity).value = rezPlothIndex
                         End If
 
-                        If columnAccuracyForFactor <> 0 Then
-                            sheetForResults.Cells(uf7_10.firstEmptyRow, columnAccuracyForFactor).value = plotnostFactor
+                        If columnAccuracyForFactor <> 0 And rezPlothFactor <> NO_VALUE Then
+                            sheetForResults.Cells(uf7_10.firstEmptyRow, columnAccuracyForFactor).value = rezPlothFactor
                         End If
 
                         ' When both RL bounds are set, the second block wins: down takes the

@@ -520,17 +520,17 @@ Partial Module compute
         index_max = Maximum(dataPoints, size, 0)
         factor_min = Minimum(dataPoints, size, 1)
         ' A missing bound is replaced by one beyond the data, so that side holds every row. With
-        ' index_2 = NO_VALUE, index_1 = 5 and a maximum of 9, the interval becomes [5, 10].
+        ' index_2 = NO_VALUE, index_1 = 5 and a minimum of 1, the interval becomes [0, 5].
         If index_2 = NO_VALUE Then
-            index_2 = index_1
-            index_1 = index_max + 1
-        ElseIf index_1 = NO_VALUE Then
+            index_2 = Minimum(dataPoints, size, 0) - 1
+        End If
+        If index_1 = NO_VALUE Then
             index_1 = index_max + 1
         End If
         If factor_1 = NO_VALUE Then
-            factor_1 = factor_2
-            factor_2 = factor_min - 1
-        ElseIf factor_2 = NO_VALUE Then
+            factor_1 = Maximum(dataPoints, size, 1) + 1
+        End If
+        If factor_2 = NO_VALUE Then
             factor_2 = factor_min - 1
         End If
         For i = 1 To size
@@ -598,8 +598,9 @@ Partial Module compute
         min_index2 = Minimum(dataPoints, numRows, 0)
         min_factor2 = Minimum(dataPoints, numRows, 1)
         ' In these cases the outer loop runs once with i = 0. The search becomes a single pass
-        ' over j instead of all ordered pairs, and the i <> j test never skips a row.
-        If (needFindIndex_2 = False And needFindIndex_1 = True And needFindFactor_2 = False And needFindFactor_1 = True) Or (needFindIndex_2 = True And needFindIndex_1 = False And needFindFactor_2 = False And needFindFactor_1 = True) Or (needFindIndex_2 = False And needFindIndex_1 = True And needFindFactor_2 = True And needFindFactor_1 = False) Or (needFindIndex_2 = True And needFindIndex_1 = False And needFindFactor_2 = True And needFindFactor_1 = False) Or b_knowIndex = True Or b_knowFactor = True Then
+        ' over j instead of all ordered pairs, and the i <> j test never skips a row. A known
+        ' border with both borders of the other axis searched still needs the pairs.
+        If (needFindIndex_2 = False And needFindIndex_1 = True And needFindFactor_2 = False And needFindFactor_1 = True) Or (needFindIndex_2 = True And needFindIndex_1 = False And needFindFactor_2 = False And needFindFactor_1 = True) Or (needFindIndex_2 = False And needFindIndex_1 = True And needFindFactor_2 = True And needFindFactor_1 = False) Or (needFindIndex_2 = True And needFindIndex_1 = False And needFindFactor_2 = True And needFindFactor_1 = False) Or (b_knowIndex = True And Not (needFindFactor_2 = True And needFindFactor_1 = True)) Or (b_knowFactor = True And Not (needFindIndex_2 = True And needFindIndex_1 = True)) Then
             steps_i_index_2 = 0
             steps_i_bord = 0
 

@@ -54,6 +54,17 @@ Partial Module compute
             If (findAllBordersMethod1(method, alpha, beta, 0, 1, _
                                 numRows, 2, quality, quality_1, quality_2, border_1, border_2, sheet, _
                                 row, column, new_alpha_1, new_alpha_2, new_beta_1, new_beta_2, False) = False) Then
+                ' The negated columns get their signs back before leaving, as on success.
+                If (needFindIndexBorder = 0) Then
+                    For num = 1 To numRows Step 1
+                        dataPoints(num - 1, useInComputeTest) = -1 * dataPoints(num - 1, useInComputeTest)
+                    Next num
+                End If
+                If (needFindFactorBorder = 1) Then
+                    For num = 1 To numRows Step 1
+                        dataPoints(num - 1, noUseInComputeTest) = -1 * dataPoints(num - 1, noUseInComputeTest)
+                    Next num
+                End If
                 Return False
             End If
 
@@ -339,9 +350,10 @@ Partial Module compute
                         alpha_up_f = -1
                         beta_f = new_beta
                     Else
-                        known_border = dataPoints(i - 1, useInCompute)
-                        ' Unlike the single-cut branch, this call keeps the column order; mode 2
-                        ' selects the hit rate outside the band.
+                        known_border = dataPoints(i - 1, noUseInCompute)
+                        ' Unlike the single-cut branch, this call keeps the column order, so the
+                        ' known border is a noUseInCompute value; mode 2 selects the hit rate
+                        ' outside the band.
                         currQuality_2 = checkConditions_2in1(i, j, useInCompute, noUseInCompute, numRows, numColumns, method, known_border, _
                                                             alpha, beta, sheet, row, column, _
                                                             alpha_out_small, alpha_inside, alpha_up, new_beta, 2)
@@ -357,7 +369,7 @@ Partial Module compute
                             alpha_out_small_2 = -1
                             alpha_up_2 = -1
                         Else
-                            known_border = dataPoints(i - 1, useInCompute)
+                            known_border = dataPoints(i - 1, noUseInCompute)
                             tempQ_2 = checkConditions_2in1(i, j, useInCompute, noUseInCompute, numRows, numColumns, method + 1, known_border, _
                                                          alpha, beta, sheet, row, column, _
                                                          alpha_out_small_2, alpha_inside_2, alpha_up_2, new_beta_2_local, 2)
@@ -778,10 +790,10 @@ Partial Module compute
         Next
         ' test_border 3 also counts the candidate row itself, which the strict comparison above
         ' leaves out. It adds to n_store when knownBorder is at least the candidate's own value in
-        ' the useInCompute column.
+        ' the noUseInCompute column, as for every other row.
         If (test_border = 3) Then
             N = N + 1
-            If (border >= dataPoints(num - 1, useInCompute)) Then
+            If (border >= dataPoints(num - 1, noUseInCompute)) Then
                 n_store = n_store + 1
             End If
         End If

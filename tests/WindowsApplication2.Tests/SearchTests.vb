@@ -61,6 +61,19 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub TheCombinedSearchWithDensityWritesTheDensityOfEachAxis()
+        Dim sheet = OpenData()
+        ChooseRanges(sheet, "A2:A21", "C2:C21", "A1:D1")
+        Click(compute.uf7_10.CheckBoxComputeAll)
+        Click(compute.uf7_10.RadioButtonWithDensity)
+        Assert.Empty(Confirm())
+        Dim results As Excel.Worksheet = compute.xlApp.Worksheets("Результаты")
+        ' Index from 4 up goes with factor up to 17.
+        Assert.Equal({4.0, 17.0}, {results.Cells(2, 8).Value, results.Cells(2, 9).Value})
+        Assert.Equal({1.0, 1.0}, {results.Cells(2, 22).Value, results.Cells(2, 23).Value})
+    End Sub
+
+    <Fact>
     Public Sub ColumnsOfUnequalLengthAreRefusedAndTheFormComesBack()
         Dim sheet = OpenData()
         Dim form = compute.uf7_10
