@@ -34,8 +34,8 @@ Public Class MyRange : Implements System.Collections.IEnumerable
                 If (rng_Cursor < 0) Or (rng_Cursor = rnglocal.Count) Then
                     Throw New System.InvalidOperationException
                 Else
-                    ' Every step yields the whole wrapped range, not a single cell.
-                    Return rnglocal
+                    ' The cursor is 0-based and Cells is 1-based, so cursor 0 yields the first cell.
+                    Return rnglocal.Cells(rng_Cursor + 1)
                 End If
             End Get
         End Property

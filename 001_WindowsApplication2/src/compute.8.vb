@@ -23,6 +23,7 @@ Partial Module compute
     Public Function InitRangeOfMark()
         Dim i, j, count As Long
         Dim cells, cells2, rngRes As Excel.Range
+        Dim started As Boolean = False
 
         cells = Nothing
         cells2 = Nothing
@@ -46,9 +47,12 @@ Partial Module compute
             Next i
             If cells IsNot Nothing Then cells.EntireRow.Select()
             If cells IsNot Nothing Then
-                If cells2 Is Nothing Then
+                ' started tells the first column with matches from an intersection that came out
+                ' empty, which stays empty.
+                If Not started Then
                     cells2 = cells
-                Else
+                    started = True
+                ElseIf cells2 IsNot Nothing Then
                     ' Intersecting with whole rows lets cells from different columns meet on a
                     ' shared row number. The result keeps the cells of the earlier columns.
                     cells2 = xlApp.Intersect(cells.EntireRow, cells2)
@@ -63,6 +67,7 @@ Partial Module compute
     Public Function InitRangeOfGroups()
         Dim cells2, cells3, rngRes As Excel.Range
         Dim i, j, k As Long
+        Dim started As Boolean
         cells2 = Nothing
         rngRes = Nothing
         cells3 = Nothing
@@ -74,6 +79,7 @@ Partial Module compute
         ' range keeps it, so it must be reset to Nothing before it can be recomputed.
         For k = 1 To curCountGroup
             cells3 = Nothing
+            started = False
             If Groups(k - 1).rng Is Nothing Then
                 For j = 1 To countGroupColumns
                     UpdateUFP()
@@ -82,14 +88,17 @@ Partial Module compute
                         rngRes = GetCellsWithValue(GroupColumns(j - 1).rng, Groups(k - 1).valuesGroupColumns(j - 1).GetValue(i - 1))
                         If cells2 Is Nothing Then
                             cells2 = rngRes
-                        Else
+                        ElseIf rngRes IsNot Nothing Then
                             cells2 = xlApp.Union(cells2, rngRes)
                         End If
                     Next i
+                    ' A column with no matched value sets no condition. As in InitRangeOfMark,
+                    ' an intersection that came out empty stays empty.
                     If cells2 IsNot Nothing Then
-                        If cells3 Is Nothing Then
+                        If Not started Then
                             cells3 = cells2
-                        Else
+                            started = True
+                        ElseIf cells3 IsNot Nothing Then
                             cells3 = xlApp.Intersect(cells2.EntireRow, cells3)
                         End If
                     End If
@@ -130,7 +139,8 @@ Partial Module compute
     End Function
     Public Function RemoveGroups()
         Dim i, j As Long
-        For i = 1 To countGroups
+        ' Only the first curCountGroup slots hold groups; the rest of the array is empty.
+        For i = 1 To curCountGroup
             For j = 1 To Groups(i - 1).countGroupColumns
                 Groups(i - 1).valuesGroupColumns(j - 1) = Nothing
             Next
@@ -314,9 +324,10 @@ Partial Module compute
         Else
             rngRes = xlApp.Intersect(Mark.rng.EntireRow, rngDif)
         End If
-        ' A group with no matched range counts zero rows. The rows are intersected with the whole
-        ' rows of the group, so group cells in any column select their data rows.
-        If Groups(num - 1).rng Is Nothing Then
+        ' A group with no matched range counts zero rows, as do marked rows that miss the data.
+        ' The rows are intersected with the whole rows of the group, so group cells in any column
+        ' select their data rows.
+        If Groups(num - 1).rng Is Nothing Or rngRes Is Nothing Then
             Return 0
         End If
         rngRes = xlApp.Intersect(Groups(num - 1).rng.EntireRow, rngRes)
