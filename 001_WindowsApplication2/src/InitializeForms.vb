@@ -40,6 +40,8 @@ Partial Module InitializeForms
 
             ' источник данных
             compute.CurrentWorkBook = compute.xlApp.Workbooks.Open(FileName)
+            ' A new workbook has no data sheet yet; the first range chosen in it sets one.
+            compute.CurrentWorkSheet = Nothing
             ' Excel is made visible so the user can pick sheets and ranges in the opened workbook.
             compute.CurrentWorkBook.Application.Visible = True
             compute.CurrentWorkBook.Activate()
@@ -401,7 +403,7 @@ Partial Module InitializeForms
                 End If
                 ' Shows passing rows over total rows. NumData walks every row with the progress
                 ' form, so each refresh is a full scan.
-                compute.uf4_7.LabelNumberOfData.Text = CStr(NumData(compute.newDataInNewWS)) + "/" + CStr(tmp)
+                compute.uf4_7.LabelNumberOfData.Text = CStr(NumData(compute.newDataInNewWS, True)) + "/" + CStr(tmp)
             End If
         Else
             If compute.RangeOfDataLocal Is Nothing And compute.RangeOfIndexesLocal Is Nothing Then
@@ -414,7 +416,7 @@ Partial Module InitializeForms
                     If compute.CurrentWorkSheet.UsedRange.Cells(1).Row = 1 Then
                         tmp = tmp - 1
                     End If
-                    compute.uf4_7.LabelNumberOfData.Text = CStr(NumData(compute.newDataInNewWS)) + "/" + CStr(tmp)
+                    compute.uf4_7.LabelNumberOfData.Text = CStr(NumData(compute.newDataInNewWS, True)) + "/" + CStr(tmp)
                 ElseIf compute.Algorithm = compute.Algorithm_.Algorithm3 Then
                     tmp = compute.CountAllRows(compute.RangeOfIndexesLocal)
                     If Not compute.RangeOfIndexesLocal Is Nothing And Not compute.Mark Is Nothing Then
@@ -1135,7 +1137,7 @@ Partial Module InitializeForms
 
             ' The header in row 1 of the current sheet names the column. If it is blank, the
             ' column number is used, unlike InitializeUserForm9, which always uses the number.
-            If compute.CurrentWorkSheet.Cells(1, tmp.rng.Column).Value <> "" Then
+            If CStr(compute.CurrentWorkSheet.Cells(1, tmp.rng.Column).Value) <> "" Then
                 tmp.nameColumn = compute.CurrentWorkSheet.Cells(1, tmp.rng.Column).Value
             Else
                 tmp.nameColumn = "Столбец " + CStr(tmp.rng.Column)
@@ -1279,7 +1281,7 @@ Partial Module InitializeForms
     End Sub
 
     '---------------------------- (номер -2 в update...)
-    Public Function NumData(ByRef rng As Excel.Range) As Long
+    Public Function NumData(ByRef rng As Excel.Range, Optional ByVal ofUserForm4_7 As Boolean = False) As Long
 
         Dim counter, max_count As Long
         max_count = compute.CountAllRows(rng)
@@ -1288,45 +1290,50 @@ Partial Module InitializeForms
 
         ' получаем Критерий точности, Кол-во элементов в выборке:
         Dim lowBorder As Double
-        ' Reads uf4's controls even when called while filling uf4_7's label.
-        If compute.uf4.RadioButtonDeleteElements.Checked Then
-            ' получаем lowBorder из TextBoxDeleteElements
-            lowBorder = CDbl(compute.uf4.TextBoxDeleteElements.Text) * 100
-        Else
-            ' получаем lowBorder из TextBoxDeleteElementsDefault
-            lowBorder = CDbl(compute.uf4.TextBoxDeleteElementsDefault.Text) * 100
-        End If
-        If compute.uf4.CheckBoxDeleteElements.Checked = False Then
-            ' -1 disables the element filter. For non-negative data every numeric cell is above -1
-            ' and counts.
-            lowBorder = -1
-        End If
-
         Dim minSum As Double
         Dim numVid As Long
-        If compute.uf4.RadioButton2Elements.Checked Then
-            numVid = 2
-        ElseIf compute.uf4.RadioButton3Elements.Checked Then
-            numVid = 3
-        ElseIf compute.uf4.RadioButton4Elements.Checked Then
-            numVid = 4
-        ElseIf compute.uf4.RadioButtonAllElements.Checked Then
-            ' numVid 0 means any count passes curCount >= numVid, so the element count no longer
-            ' limits rows. If no radio button is checked, numVid also stays 0.
-            numVid = 0
-        ElseIf compute.uf4.RadioButtonNElements.Checked Then
-            ' Implicit conversion from text. Non-numeric text throws InvalidCastException.
-            numVid = compute.uf4.TextBoxNElements.Text
-        End If
-        ' get minSum
-        If compute.uf4.RadioButtonDeleteData.Checked Then
-            minSum = CDbl(compute.uf4.TextBoxDeleteData.Text) * 100
+        If ofUserForm4_7 Then
+            ' uf4_7 keeps its own settings, read as CheckRow reads them.
+            lowBorder = compute.uf4_7.GetLowBorder()
+            numVid = compute.uf4_7.GetNumVid()
+            minSum = compute.uf4_7.GetMinSum()
         Else
-            minSum = CDbl(compute.uf4.TextBoxDeleteDataDefault.Text) * 100
-        End If
-        If compute.uf4.CheckBoxDeleteData.Checked = False Then
-            ' Likewise, a sum above -1 lets every row of non-negative data through.
-            minSum = -1
+            If compute.uf4.RadioButtonDeleteElements.Checked Then
+                ' получаем lowBorder из TextBoxDeleteElements
+                lowBorder = CDbl(compute.uf4.TextBoxDeleteElements.Text) * 100
+            Else
+                ' получаем lowBorder из TextBoxDeleteElementsDefault
+                lowBorder = CDbl(compute.uf4.TextBoxDeleteElementsDefault.Text) * 100
+            End If
+            If compute.uf4.CheckBoxDeleteElements.Checked = False Then
+                ' -1 disables the element filter. For non-negative data every numeric cell is
+                ' above -1 and counts.
+                lowBorder = -1
+            End If
+            If compute.uf4.RadioButton2Elements.Checked Then
+                numVid = 2
+            ElseIf compute.uf4.RadioButton3Elements.Checked Then
+                numVid = 3
+            ElseIf compute.uf4.RadioButton4Elements.Checked Then
+                numVid = 4
+            ElseIf compute.uf4.RadioButtonAllElements.Checked Then
+                ' numVid 0 means any count passes curCount >= numVid, so the element count no
+                ' longer limits rows. If no radio button is checked, numVid also stays 0.
+                numVid = 0
+            ElseIf compute.uf4.RadioButtonNElements.Checked Then
+                ' Implicit conversion from text. Non-numeric text throws InvalidCastException.
+                numVid = compute.uf4.TextBoxNElements.Text
+            End If
+            ' get minSum
+            If compute.uf4.RadioButtonDeleteData.Checked Then
+                minSum = CDbl(compute.uf4.TextBoxDeleteData.Text) * 100
+            Else
+                minSum = CDbl(compute.uf4.TextBoxDeleteDataDefault.Text) * 100
+            End If
+            If compute.uf4.CheckBoxDeleteData.Checked = False Then
+                ' Likewise, a sum above -1 lets every row of non-negative data through.
+                minSum = -1
+            End If
         End If
 
 

@@ -35,7 +35,10 @@ Public Class UserForm22
 
     Private Sub CommandButtonNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandButtonNext.Click
         ' ListBox indexes start at 0 and the Workbooks collection at 1, so list item 0 maps to
-        ' Workbooks(1). With nothing selected, SelectedIndex is -1, which gives Workbooks(0).
+        ' Workbooks(1). With nothing selected, SelectedIndex is -1 and Next does nothing.
+        If uf22.ListBoxOpenedExcelFiles.SelectedIndex < 0 Then
+            Exit Sub
+        End If
         CurrentWorkBook = xlApp.Workbooks(uf22.ListBoxOpenedExcelFiles.SelectedIndex + 1)
         uf22.Hide()
         UnInitializeUserForm22()

@@ -52,6 +52,10 @@ Public Class UserForm4
             If RangeOfData Is Nothing Then
                 Exit Sub
             End If
+            ' A count of elements to keep must be a number of at least 0, or Next does nothing.
+            If uf4.RadioButtonNElements.Checked AndAlso Not (IsNumeric(uf4.TextBoxNElements.Text) AndAlso CDbl(uf4.TextBoxNElements.Text) >= 0) Then
+                Exit Sub
+            End If
         ElseIf Algorithm = Algorithm_.Algorithm3 Then
             ' Algorithm3 needs at least one of the two ranges. It stops only when both are
             ' Nothing.

@@ -29,7 +29,7 @@ Public Class UserForm4_7
             MsgBox("Выделите таблицу данных!", 0 + 16, "Ошибка")
             Exit Sub
         End If
-        CurrentWorkSheet = xlApp.ActiveSheet
+        If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
         If xlApp.ActiveSheet IsNot CurrentWorkSheet Then
             MsgBox("Выделите таблицу данных в листе с данными!" & _
                    vbNewLine & "FIXME!!!", 0 + 16, "Ошибка")
@@ -190,7 +190,7 @@ Public Class UserForm4_7
     Private Sub CommandButtonSelectGroupsOfData_Click _
         (ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles CommandButtonSelectGroupsOfData.Click
-        CurrentWorkSheet = xlApp.ActiveSheet
+        If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
         If xlApp.ActiveSheet IsNot CurrentWorkSheet Then
             MsgBox("Выделите элементы группировки в листе с данными!", 0 + 16, "Ошибка")
             CurrentWorkSheet.Activate()
@@ -415,7 +415,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
                 (ByVal sender As System.Object, ByVal e As System.EventArgs) _
                 Handles CommandButtonSelectMarks.Click
         'Выделение обязательно в текущем рабочем листе
-        CurrentWorkSheet = xlApp.ActiveSheet
+        If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
         'Проверяем правильность выделения
         If xlApp.ActiveSheet IsNot CurrentWorkSheet Then
             MsgBox("Выделите элементы группировки в листе с данными!", 0 + 16, "Ошибка")

@@ -22,7 +22,7 @@ Public Class UserForm7
             MsgBox("Выделите таблицу данных!", vbOKOnly + vbCritical, "Ошибка")
             Exit Sub
         End If
-        CurrentWorkSheet = xlApp.ActiveSheet
+        If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
         If xlApp.ActiveSheet IsNot CurrentWorkSheet Then
             MsgBox("Выделите таблицу данных в листе с данными!" + vbCrLf + "FIXME!!!", vbOKOnly + vbCritical, "Ошибка")
             CurrentWorkSheet.Activate()
@@ -37,7 +37,7 @@ Public Class UserForm7
     End Sub
 
     Private Sub CommandButtonSelectIndexes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandButtonSelectIndexes.Click
-        CurrentWorkSheet = xlApp.ActiveSheet
+        If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
         If xlApp.Selection.count = 1 Then
             MsgBox("Выделите таблицу индексов!", vbOKOnly + vbCritical, "Ошибка")
             Exit Sub
@@ -57,7 +57,7 @@ Public Class UserForm7
     End Sub
 
     Private Sub CommandButtonSelectFactors_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CoomandButtonSelectFactors.Click
-        CurrentWorkSheet = xlApp.ActiveSheet
+        If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
         If xlApp.Selection.count = 1 Then
             MsgBox("Выделите таблицу факторов!", vbOKOnly + vbCritical, "Ошибка")
             Exit Sub
@@ -96,7 +96,7 @@ Public Class UserForm7
     End Sub
 
     Private Sub CommandButtonSelectGroupsOfData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandButtonSelectGroupsOfData.Click
-        CurrentWorkSheet = xlApp.ActiveSheet
+        If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
         If xlApp.ActiveSheet IsNot CurrentWorkSheet Then
             MsgBox("Выделите элементы группировки в листе с данными!", vbOKOnly + vbCritical, "Ошибка")
             CurrentWorkSheet.Activate()
@@ -127,7 +127,7 @@ Public Class UserForm7
     End Sub
 
     Private Sub CommandButtonSelectNames_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandButtonSelectNames.Click
-        CurrentWorkSheet = xlApp.ActiveSheet
+        If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
         ' Names must come from one contiguous area that is a single row.
         If xlApp.Selection.Areas.count > 1 Then
             MsgBox("Множественное выделение не допускается!", vbOKOnly + vbCritical, "Ошибка")
@@ -549,7 +549,7 @@ Public Class UserForm7
     End Sub
 
     Private Sub CommandButtonSelectMark_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandButtonSelectMarks.Click
-        CurrentWorkSheet = xlApp.ActiveSheet
+        If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
         If xlApp.ActiveSheet IsNot CurrentWorkSheet Then
             MsgBox("Выделите элементы группировки в листе с данными!", vbOKOnly + vbCritical, "Ошибка")
             CurrentWorkSheet.Activate()

@@ -59,11 +59,14 @@ Public Class UserForm8
         End If
         If uf8.CheckBoxIgnoreCurrentCell.Checked = True Then
             SetAllIgnoreBadCellsValueOne(IDOfData, CurrentBadCell, True)
-            CountRealBadCells -= 1S
+            ' The count is taken afresh from the flags and the sheet, so cells fixed meanwhile or
+            ' toggled before are counted once.
+            recalculateRealBadCells(IDOfData)
             uf8.TextBoxCurrentCell.BackColor = System.Drawing.Color.FromArgb(0, 255, 0)
             If CountRealBadCells = 0S Then
-                ' Setting Checked does not raise Click, so the all-data handler does not run here.
+                ' Setting Checked does not raise Click, so the all-data handler is called by hand.
                 uf8.CheckBoxIgnoreAllData.Checked = True
+                uf8.CheckBoxIgnoreAllData_Click(Nothing, Nothing)
             End If
         Else
             ' The all-data handler is called by hand because setting Checked does not raise Click.
@@ -78,11 +81,9 @@ Public Class UserForm8
                 uf8.TextBoxCurrentCell.BackColor = System.Drawing.Color.FromArgb(0, 255, 0)
             Else
                 uf8.TextBoxCurrentCell.BackColor = System.Drawing.Color.FromArgb(255, 0, 0)
-                CountRealBadCells += 1S
             End If
+            recalculateRealBadCells(IDOfData)
         End If
-        ' Cells(10, 10) is J10 of the active sheet, and whatever it holds is overwritten.
-        xlApp.ActiveSheet.Cells(10, 10).Value = CountRealBadCells
     End Sub
 
 
