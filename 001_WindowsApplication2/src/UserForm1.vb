@@ -7,7 +7,7 @@ Public Class UserForm1
         ' This runs outside the Try, so its exceptions are not caught here.
         InitializeForms.FirstInitializeUserForm7()
 
-        ' An exception in any of these steps ends the handler without a message.
+        ' An exception in any of these steps is shown, and the first screen comes back.
         Try
             'Выбираем файл и закрываем форму
             Me.Hide()
@@ -17,7 +17,10 @@ Public Class UserForm1
             wait.Refresh()
             FileFromDisk = True
             InitializeForms.InitializeUserForm21()
-        Catch
+        Catch ex As Exception
+            wait.Hide()
+            Me.Show()
+            MsgBox(ex.Message, 16, "Ошибка")
             Return
         End Try
     End Sub

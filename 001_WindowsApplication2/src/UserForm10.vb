@@ -71,7 +71,7 @@ Friend Class UserForm10
         ' application's message loops are ended, so the Excel instance closes together with the
         ' tool.
         If (answer = MsgBoxResult.Yes) Then
-            UnloadAllFormsExcept(Forms_.UserForm4_)
+            UnloadAllFormsExcept(Forms_.UserForm10_)
             compute.uf10.Hide()
             compute.uf10.Finalize()
             xlApp.Quit()
@@ -352,8 +352,8 @@ Friend Class UserForm10
             If IsNumeric(compute.uf10.TextBoxBorderForRL.Text) Then
                 Value = CDbl(compute.uf10.TextBoxBorderForRL.Text)
                 ' Counts from 1 and writes index i - 1, so with 4 columns indexes 0..3 are filled.
-                ' Both loops take their count from RangeOfIndexes.
-                For i = 1 To CountAllColumns(RangeOfIndexes)
+                ' Each loop takes its count from the range its array belongs to.
+                For i = 1 To CountAllColumns(RangeOfFactors)
                     EDYInFactors(i - 1) = Value
                 Next
             End If

@@ -73,7 +73,8 @@ Public Class UserForm9
         Dim c As Object
         Dim i As Long
 
-        compute.uf9.AutoScrollPosition = New System.Drawing.Point(compute.uf9.AutoScrollPosition.X, compute.uf9.AutoScrollPosition.Y)
+        ' The getter gives the offsets as negative numbers and the setter takes them positive.
+        compute.uf9.AutoScrollPosition = New System.Drawing.Point(-compute.uf9.AutoScrollPosition.X, -compute.uf9.AutoScrollPosition.Y)
 
         For i = 0 To compute.uf9.Controls.Count - 1
             c = compute.uf9.Controls(CInt(i))

@@ -350,7 +350,6 @@ Public Class UserFormF
                             PrintStat(newWSForRes, xlApp.Range(newWSForRes.Cells(2, 2 + CountAllColumns(firstRangeNames)), newWSForRes.Cells(2 + CountAllRows(firstRangeNames) + CountAllRows(secondRangeNames) - 1, 2 + CountAllColumns(firstRangeNames))), 2 + CountAllRows(firstRangeNames) + CountAllRows(secondRangeNames), 1)
 
                             WSResultDA.Cells(firstEmptyRowWSResultDA, 2).Value = "НЕРАЗЛИЧИМЫ"
-                            WSResultDA.Cells(firstEmptyRowWSResultDA, 3).Value = "Лист " + newWSForRes.Name
                             Try
                                 ' Excel rejects duplicate, overlong or invalid sheet names. The
                                 ' sheet then keeps its default name.
@@ -358,6 +357,7 @@ Public Class UserFormF
                                     + Groups(index2 - 1).name
                             Catch
                             End Try
+                            WSResultDA.Cells(firstEmptyRowWSResultDA, 3).Value = "Лист " + newWSForRes.Name
                             resultString += "(лист " + newWSForRes.Name + ")" + vbLf + vbLf
 
                             ' во всех остальных случаях гипотезу отвергаем

@@ -207,8 +207,10 @@ Partial Module compute
         Dim i As Integer
         ' Forms is indexed by Forms_ values (see Forms(NextForm_) in CheckData), so each slot must
         ' match its enum value. Slots 6 and 17 are never filled and stay Nothing.
-        For i = 0 To CInt(i = CountForms)
-            Forms(i).hide()
+        For i = 0 To CountForms - 1
+            If Not Forms(i) Is Nothing Then
+                Forms(i).hide()
+            End If
         Next
     End Sub
 
@@ -290,7 +292,6 @@ Partial Module compute
             errorcell_.Select()
         End If
 
-        MsgBox("time")
         badcell = SetBadCells(IDOfData, errorcell_)
 
         If badcell Is Nothing Then
@@ -544,9 +545,9 @@ Partial Module compute
             If IsNumeric(uf7_10.TextBoxBorderForRL.Text) Then
                 CountAllColumnsRangeOfIndexes = CountAllColumns(RangeOfIndexes)
                 c = CDbl(uf7_10.TextBoxBorderForRL.Text)
-                ' The target array must already hold at least as many elements as RangeOfIndexes
-                ' has columns. Non-numeric text leaves its earlier values unchanged.
-                For i = 1 To CountAllColumnsRangeOfIndexes
+                ' EDYInFactors holds one value per factor column. Non-numeric text leaves its
+                ' earlier values unchanged.
+                For i = 1 To CountAllColumnsRangeOfFactors
                     EDYInFactors(i - 1) = c
                 Next
             End If

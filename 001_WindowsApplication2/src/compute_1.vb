@@ -153,8 +153,8 @@ Module compute_1
                     ' =ОТРЕЗОК('logar'!$A$6:'logar'!$C$6;'logar'!$A$5:'logar'!$C$5).
                     firstCellIJ_1 = "=ОТРЕЗОК('" & wst.Name & "'!" & wst.Cells(q + i3, 1).Address & ":'" & wst.Name & "'!" & wst.Cells(q + i3, 1 + curNumNumbers - 1).Address & ";'" & wst.Name & "'!" & wst.Cells(i3, 1).Address & ":'" & wst.Name & "'!" & wst.Cells(i3, 1 + curNumNumbers - 1).Address & ")"
 
-                    wst2.Cells(i2 + q, j2 + 0).Formula = firstCellIJ_1
-                    wst2.Cells(i2 + q, j2 + 1).Formula = "=НАКЛОН(    '" & wst.Name & "'!" & wst.Cells(i3 + q, 1).Address & ":'" & wst.Name & "'!" & wst.Cells(i3 + q, 1 + curNumNumbers - 1).Address & ";'" & wst.Name & "'!" & wst.Cells(i3, 1).Address & ":'" & wst.Name & "'!" & wst.Cells(i3, 1 + curNumNumbers - 1).Address & ")"
+                    wst2.Cells(i2 + q, j2 + 0).FormulaLocal = firstCellIJ_1
+                    wst2.Cells(i2 + q, j2 + 1).FormulaLocal = "=НАКЛОН(    '" & wst.Name & "'!" & wst.Cells(i3 + q, 1).Address & ":'" & wst.Name & "'!" & wst.Cells(i3 + q, 1 + curNumNumbers - 1).Address & ";'" & wst.Name & "'!" & wst.Cells(i3, 1).Address & ":'" & wst.Name & "'!" & wst.Cells(i3, 1 + curNumNumbers - 1).Address & ")"
                     ' A = e^a; for example, a = 2 gives A of about 7.389.
                     wst2.Cells(i2 + q, j2 + 2).Formula = "=EXP(" & wst2.Cells(i2 + q, j2 + 0).Address & ")"
                 End If
@@ -182,8 +182,8 @@ Module compute_1
                 If curNumNumbers > 0 Then
                     ' The exponential fit still uses y = ln n, but x is the raw row i3 of the data
                     ' sheet rather than its logarithm, so ln n = b + z*x.
-                    wst2.Cells(i2 + q, j2 + 3).Formula = "=ОТРЕЗОК('" & wst.Name & "'!" & wst.Cells(i3 + q, 1).Address & ":'" & wst.Name & "'!" & wst.Cells(i3 + q, 1 + curNumNumbers - 1).Address & ";'" & wstData.Name & "'!" & wstData.Cells(i3, j3).Address & ":'" & wstData.Name & "'!" & wstData.Cells(i3, j3 + curNumNumbers - 1).Address & ")"
-                    wst2.Cells(i2 + q, j2 + 4).Formula = "=НАКЛОН(    '" & wst.Name & "'!" & wst.Cells(i3 + q, 1).Address & ":'" & wst.Name & "'!" & wst.Cells(i3 + q, 1 + curNumNumbers - 1).Address & ";'" & wstData.Name & "'!" & wstData.Cells(i3, j3).Address & ":'" & wstData.Name & "'!" & wstData.Cells(i3, j3 + curNumNumbers - 1).Address & ")"
+                    wst2.Cells(i2 + q, j2 + 3).FormulaLocal = "=ОТРЕЗОК('" & wst.Name & "'!" & wst.Cells(i3 + q, 1).Address & ":'" & wst.Name & "'!" & wst.Cells(i3 + q, 1 + curNumNumbers - 1).Address & ";'" & wstData.Name & "'!" & wstData.Cells(i3, j3).Address & ":'" & wstData.Name & "'!" & wstData.Cells(i3, j3 + curNumNumbers - 1).Address & ")"
+                    wst2.Cells(i2 + q, j2 + 4).FormulaLocal = "=НАКЛОН(    '" & wst.Name & "'!" & wst.Cells(i3 + q, 1).Address & ":'" & wst.Name & "'!" & wst.Cells(i3 + q, 1 + curNumNumbers - 1).Address & ";'" & wstData.Name & "'!" & wstData.Cells(i3, j3).Address & ":'" & wstData.Name & "'!" & wstData.Cells(i3, j3 + curNumNumbers - 1).Address & ")"
                     wst2.Cells(i2 + q, j2 + 5).Formula = "=EXP(" & wst2.Cells(i2 + q, j2 + 3).Address & ")"
                 End If
             Next
@@ -496,10 +496,10 @@ Module compute_1
                     grpValues.Select()
                     grpData = resultApp.Range(resultWorkSheet.Cells(firstGroupRows(i - 1), 2), resultWorkSheet.Cells(lastGroupRows(i - 1), valCol - 1))
                     grpDataHeader = resultApp.Range(resultWorkSheet.Cells(1, 2), resultWorkSheet.Cells(1, valCol - 1))
-                    ' The first group with rows takes over the placeholder sheet; once it is
-                    ' renamed, each later group gets a new sheet. Sheets.Add inserts before the
+                    ' The first group with rows takes over the placeholder sheet; each later group
+                    ' gets a new sheet, even when a rename failed. Sheets.Add inserts before the
                     ' active sheet, which is the previous group's sheet.
-                    If resultWorkBook.Sheets(1).Name = "delete" Then
+                    If resultWorkBook.Sheets(1).Name = "delete" And grpWS Is Nothing Then
                         grpWS = resultWorkBook.Sheets(1)
                     Else
                         grpWS = resultWorkBook.Sheets.Add()

@@ -21,6 +21,22 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub AWorkbookThatFailsToOpenIsReportedOnTheFirstScreen()
+        Start()
+        compute.xlApp.NextOpenFilename = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "нет.xlsx")
+        Assert.Single(Answering(DialogResult.OK, Sub() compute.uf1.CommandButtonNext.PerformClick()))
+        Assert.True(compute.uf1.Visible)
+        Assert.False(compute.wait.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub UnloadAllFormsHidesEveryScreen()
+        OpenData()
+        compute.UnloadAllForms()
+        Assert.False(compute.uf7_10.Visible)
+    End Sub
+
+    <Fact>
     Public Sub ExitAndTheCloseBoxAskTheQuitQuestionAndNoKeepsTheScreen()
         Start()
         Assert.Equal({"Вы действительно хотите завершить работу с приложением?"}, Answering(DialogResult.No, Sub() Click(compute.uf1.CommandButtonCancel)))
