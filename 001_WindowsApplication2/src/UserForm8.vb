@@ -4,7 +4,7 @@ Imports VBIDE
 
 ''' <summary>
 ''' Wizard step that lists the non-numeric cells in the data. CurrentBadCell is a 1-based index into
-''' GetBadCells(IDOfData), and CountRealBadCells counts the cells not yet ignored.
+''' GetBadCells(IDOfData), and CountRealBadCells counts the cells neither ignored nor numeric yet.
 ''' </summary>
 Public Class UserForm8
 
