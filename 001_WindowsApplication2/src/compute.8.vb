@@ -47,8 +47,8 @@ Partial Module compute
             Next i
             If cells IsNot Nothing Then cells.EntireRow.Select()
             If cells IsNot Nothing Then
-                ' started tells the first column with matches from an intersection that came out
-                ' empty, which stays empty.
+                ' started marks that a column with matches was taken, so an intersection that came
+                ' out empty stays empty.
                 If Not started Then
                     cells2 = cells
                     started = True
