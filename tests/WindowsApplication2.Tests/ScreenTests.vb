@@ -63,6 +63,18 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
+    Public Sub UserForm14NamesAGroupColumnAfterItsHeaderEvenANumber()
+        OpenData()
+        Dim sheet As Excel.Worksheet = compute.xlApp.Worksheets("Прочее")
+        sheet.Cells(1, 5).Value = 2024
+        sheet.Cells(2, 5).Value = "а"
+        sheet.Cells(3, 5).Value = "б"
+        compute.CurrentWorkSheet = sheet
+        InitializeForms.InitializeUserForm14(compute.xlApp.Range(sheet.Cells(2, 5), sheet.Cells(3, 5)), "Группы")
+        Assert.Equal("2024", compute.GroupColumns(0).nameColumn)
+    End Sub
+
+    <Fact>
     Public Sub UserForm22NextWithNoWorkbookChosenStays()
         OpenData()
         compute.uf22.ListBoxOpenedExcelFiles.Items.Clear()
