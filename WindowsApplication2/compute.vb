@@ -79,13 +79,13 @@ Partial Module compute
     Public countMarkColumns, curCountMarkColumn As Long
 #End Region
 
-#Region "Переменные, связанные с разнообразием значений, помечающих столбцы"
+#Region "Переменные, связанные с разнообразием значений в столбцах группировки"
     Public GroupColumns As GroupColumn()
     Public countGroupColumns, curCountGroupColumn As Long
 
 #End Region
 
-#Region "Переменные, связанные с разнообразием значений, помечающих столбцы"
+#Region "Переменные, связанные с группами данных"
     Public Groups As GroupOfData()
     Public countGroups, curCountGroup As Long
 #End Region
@@ -618,7 +618,7 @@ Partial Module compute
 
 #End Region
 
-#Region "???????????????? ?????????? ?? ???????? ?????????????"
+#Region "Получение ячейки диапазона по ее номеру"
 
     ''' <summary>
     ''' Numbers cells area by area and, within an area, column by column (top to bottom), starting
@@ -643,7 +643,7 @@ Partial Module compute
 
 #End Region
 
-#Region "???????? ?? ???????? ?????????"
+#Region "Проверка на значение ошибки"
 
     ''' <summary>
     ''' CInt throws for values that cannot convert to an integer, such as non-numeric text, so
