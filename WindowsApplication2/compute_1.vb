@@ -81,7 +81,6 @@ Module compute_1
         'матрица ДЛЯ ЛАМЕ, КРОМЕ МЕДИАННОЙ
         If ddd <> 2 And ddd <> 1 Then
 
-            ' 3)
             'заполняем лист логарифмами рангов и численностей
             i2 = i3
             j2 = 1
@@ -120,7 +119,6 @@ Module compute_1
                 End If
             Next
 
-            ' 5)
             i2 = i3
             j2 = 1
             iCoef = i2
@@ -188,7 +186,6 @@ Module compute_1
                 End If
             Next
 
-            ' 5.5)
             'остатки
             j2 = 1
             iOst = i2
@@ -220,8 +217,6 @@ Module compute_1
                 End If
             Next
 
-            ' 8)
-            'а)
             j2 = 1
             iNo = i2
             jNo = j2
@@ -232,7 +227,6 @@ Module compute_1
             xlApp2.Worksheets(nowNumWS3).Cells(i2, j2 + 4) = "b1"
             xlApp2.Worksheets(nowNumWS3).Cells(i2, j2 + 5) = "SSr"
 
-            'в)
 
             xlApp2.Worksheets(nowNumWS3).Cells(i2 - 1, j2 + 0) = "нелинейное оценивание для гиперболической модели"
             xlApp2.Worksheets(nowNumWS3).Cells(i2 - 1, j2 + 3) = "нелинейное оценивание для экспоненциальной модели"
@@ -248,7 +242,6 @@ Module compute_1
                 Loop
 
                 If curNumNumbers > 0 Then
-                    '1)
                     'вставляем начальные a и b для обеих моделей
                     wst4.Cells(i2 + q, j2 + 0).Value = wstData.Cells(i2 + q, j3).Value
                     wst4.Cells(i2 + q, j2 + 1).Value = -1
@@ -299,7 +292,6 @@ Module compute_1
                 Loop
 
                 If curNumNumbers > 0 Then
-                    ' 2)
                     'суммы квадратов новых остатков
                     xx = "="
                     yx = "="
