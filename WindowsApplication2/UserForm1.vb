@@ -20,13 +20,13 @@ Public Class UserForm1
         Catch ex As Exception
             wait.Hide()
             Me.Show()
-            MsgBox(ex.Message, 16, "Ошибка")
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Ошибка")
             Return
         End Try
     End Sub
     Private Sub CommandButtonCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandButtonCancel.Click
         ' Yes shuts everything down, No keeps the window open, and any other answer shows an error
-        ' box with the critical icon (style 16).
+        ' box with the critical icon.
         Dim Answer As System.Windows.Forms.DialogResult = QuitMessage()
         If Answer = DialogResult.Yes Then
             UnloadAllFormsExcept(Forms_.UserForm1_)
@@ -40,7 +40,7 @@ Public Class UserForm1
         ElseIf Answer = DialogResult.No Then
             Return
         Else
-            MsgBox("Ошибка программы", 16, "Ошибка")
+            MsgBox("Ошибка программы", MsgBoxStyle.Critical, "Ошибка")
         End If
     End Sub
     Private Sub UserForm1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

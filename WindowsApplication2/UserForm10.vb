@@ -80,7 +80,7 @@ Friend Class UserForm10
         ElseIf (answer = MsgBoxResult.No) Then
             Exit Sub
         Else
-            MsgBox("Ошибка программы", 16, "Ошибка")
+            MsgBox("Ошибка программы", MsgBoxStyle.Critical, "Ошибка")
         End If
 
     End Sub

@@ -182,7 +182,7 @@ Partial Public Class UserForm12
             If uf12.CheckBoxStatVariation.Checked Then
                 j += 1
                 If i = 1 Then
-                    sheetForStatisticResults.Cells(FirstEmptyRowStatsticResults, j).Value = "Коэффициент" & Chr(10) & "вариации"
+                    sheetForStatisticResults.Cells(FirstEmptyRowStatsticResults, j).Value = "Коэффициент" & vbLf & "вариации"
                 End If
                 ' The coefficient of variation is the population standard deviation over the mean,
                 ' in percent. For 2 and 4 that is 1 / 3 * 100, about 33.3.

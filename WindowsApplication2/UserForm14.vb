@@ -39,7 +39,7 @@ Public Class UserForm14
         Catch
         End Try
         uf14.Hide()
-        Forms(18).Show()
+        Forms(Forms_.UserForm4_7).Show()
     End Sub
 
     Private Sub CommandButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandButtonOK.Click
@@ -59,8 +59,8 @@ Public Class UserForm14
         End Try
 
         ' Only when the progress form is not already shown does this handler hide the dialog and
-        ' own the progress form. The matching Forms(18).Show and EndUFP at the end run only in
-        ' that case.
+        ' own the progress form. The matching Forms(Forms_.UserForm4_7).Show and EndUFP at the end
+        ' run only in that case.
         If ufp.Visible = False Then
             f = True
             uf14.Hide()
@@ -171,7 +171,7 @@ Public Class UserForm14
         uf14.AddedGroups = Nothing
 
         If f = True Then
-            Forms(18).Show()
+            Forms(Forms_.UserForm4_7).Show()
             EndUFP()
         End If
 

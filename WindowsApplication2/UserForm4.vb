@@ -437,13 +437,13 @@ Public Class UserForm4
         uf11.RichTextBoxStatusMore.Text = ""
         Dim i, j, k As Long
         Dim s As String
-        s = "Общее число данных: " & CStr(CountOfAllData()) & Chr(10) & Chr(10)
-        s = s & "Число данных после наложения условий" & Chr(10)
-        s = s & "(метки, условия на пробы)" & Chr(10)
-        s = s & CStr(CountOfAllDataWithMark()) & Chr(10) & Chr(10) : s = s & "МЕТКИ" & Chr(10)
+        s = "Общее число данных: " & CStr(CountOfAllData()) & vbLf & vbLf
+        s = s & "Число данных после наложения условий" & vbLf
+        s = s & "(метки, условия на пробы)" & vbLf
+        s = s & CStr(CountOfAllDataWithMark()) & vbLf & vbLf : s = s & "МЕТКИ" & vbLf
         If Not Mark Is Nothing Then
             For i = 1 To Mark.countMarkColumns
-                s = s & "Значение(я) столбца " & MarkColumns(i - 1).nameColumn & ":" & Chr(10)
+                s = s & "Значение(я) столбца " & MarkColumns(i - 1).nameColumn & ":" & vbLf
                 ' All values but the last are joined with ", ", and the last ends the line. For a,
                 ' b, c this gives "a, b, c". An empty list adds nothing.
                 For j = 1 To Mark.sizeValuesMarkColumns(i - 1) - 1
@@ -451,29 +451,29 @@ Public Class UserForm4
                 Next
                 If Mark.sizeValuesMarkColumns(i - 1) > 0 Then
                     j = Mark.sizeValuesMarkColumns(i - 1)
-                    s = s & CStr(Mark.valuesMarkColumns(i - 1).GetValue(j - 1)) & Chr(10)
+                    s = s & CStr(Mark.valuesMarkColumns(i - 1).GetValue(j - 1)) & vbLf
                 End If
             Next
         Else
-            s = s & "Метки отсутствуют" & Chr(10) & Chr(10)
+            s = s & "Метки отсутствуют" & vbLf & vbLf
         End If
-        s = s & "ГРУППЫ" & Chr(10) & Chr(10) : s = s & "Общее число групп: " & CStr(curCountGroup) & Chr(10)
+        s = s & "ГРУППЫ" & vbLf & vbLf : s = s & "Общее число групп: " & CStr(curCountGroup) & vbLf
         ' The loops are 1-based and index the 0-based arrays with i - 1.
         For i = 1 To curCountGroup
-            s = s & "Группа <" & Groups(i - 1).name & ">:" & Chr(10)
-            s = s & "Число данных в группе (с учетом ограничений): " & CStr(CountOfGroupWithMark(i)) & Chr(10)
+            s = s & "Группа <" & Groups(i - 1).name & ">:" & vbLf
+            s = s & "Число данных в группе (с учетом ограничений): " & CStr(CountOfGroupWithMark(i)) & vbLf
             For j = 1 To Groups(i - 1).countGroupColumns
                 ' A group column header is printed only when the column has values, while mark
                 ' columns always get a header.
                 If Groups(i - 1).sizeValuesGroupColumns(j - 1) > 0 Then
-                    s = s & "Значение(я) столбца <" & GroupColumns((j - 1)).nameColumn & ">:" & Chr(10)
+                    s = s & "Значение(я) столбца <" & GroupColumns((j - 1)).nameColumn & ">:" & vbLf
                 End If
                 For k = 1 To Groups(i - 1).sizeValuesGroupColumns(j - 1) - 1
                     s = s & CStr(Groups(i - 1).valuesGroupColumns(j - 1).GetValue(k - 1)) & ", "
                 Next
                 If Groups(i - 1).sizeValuesGroupColumns(j - 1) > 0 Then
                     k = Groups(i - 1).sizeValuesGroupColumns(j - 1)
-                    s = s & CStr(Groups(i - 1).valuesGroupColumns(j - 1).GetValue(k - 1)) & Chr(10)
+                    s = s & CStr(Groups(i - 1).valuesGroupColumns(j - 1).GetValue(k - 1)) & vbLf
                 End If
             Next
         Next

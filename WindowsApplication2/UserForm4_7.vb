@@ -26,7 +26,7 @@ Public Class UserForm4_7
         Handles CommandButtonSelectBeginOfData.Click
         ' A single cell is not accepted as a table.
         If xlApp.Selection.count = 1 Then
-            MsgBox("Выделите таблицу данных!", 0 + 16, "Ошибка")
+            MsgBox("Выделите таблицу данных!", MsgBoxStyle.Critical, "Ошибка")
             Exit Sub
         End If
         If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
@@ -192,7 +192,7 @@ Public Class UserForm4_7
         Handles CommandButtonSelectGroupsOfData.Click
         If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
         If xlApp.ActiveSheet IsNot CurrentWorkSheet Then
-            MsgBox("Выделите элементы группировки в листе с данными!", 0 + 16, "Ошибка")
+            MsgBox("Выделите элементы группировки в листе с данными!", MsgBoxStyle.Critical, "Ошибка")
             CurrentWorkSheet.Activate()
             Exit Sub
         End If
@@ -255,7 +255,7 @@ Public Class UserForm4_7
                 (ByVal sender As System.Object, ByVal e As System.EventArgs) _
                 Handles CommandButtonOK.Click
         If CombinedCorrectOfDataLocal() = False Then
-            MsgBox("Данные не согласуются!", 0 + 16, "Ошибка")
+            MsgBox("Данные не согласуются!", MsgBoxStyle.Critical, "Ошибка")
             Exit Sub
         End If
         Dim flagBehindForm As Boolean = False
@@ -418,7 +418,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
         If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
         'Проверяем правильность выделения
         If xlApp.ActiveSheet IsNot CurrentWorkSheet Then
-            MsgBox("Выделите элементы группировки в листе с данными!", 0 + 16, "Ошибка")
+            MsgBox("Выделите элементы группировки в листе с данными!", MsgBoxStyle.Critical, "Ошибка")
             CurrentWorkSheet.Activate()
             Exit Sub
         End If

@@ -24,7 +24,7 @@ Public Class UserForm7_10
         'XXX МЬЮЗЮСАЙЗ
         If xlApp.Selection.count = 1 Then
             ' A single cell is rejected, so the selection must cover at least two cells.
-            MsgBox("Выделите таблицу индексов!", 16, "Ошибка")
+            MsgBox("Выделите таблицу индексов!", MsgBoxStyle.Critical, "Ошибка")
             Exit Sub
 
         End If
@@ -32,7 +32,7 @@ Public Class UserForm7_10
 
         'XXX ДЕБИЛЬНЫЙ ЮЗЕР 3
         If xlApp.ActiveSheet IsNot CurrentWorkSheet Then
-            MsgBox("Выделите таблицу данных в листе с данными!", 16, "Ошибка")
+            MsgBox("Выделите таблицу данных в листе с данными!", MsgBoxStyle.Critical, "Ошибка")
             ' The data sheet is reactivated before leaving, so the user reselects there.
             CurrentWorkSheet.Activate()
             Exit Sub
@@ -76,7 +76,7 @@ Public Class UserForm7_10
         'XXX МЬЮЗЮСАЙЗ
         If xlApp.Selection.count = 1 Then
             ' A single cell is rejected, so the selection must cover at least two cells.
-            MsgBox("Выделите таблицу факторов!", 16, "Ошибка")
+            MsgBox("Выделите таблицу факторов!", MsgBoxStyle.Critical, "Ошибка")
             Exit Sub
 
         End If
@@ -167,7 +167,7 @@ Public Class UserForm7_10
         'XXX МЬЮЗЮСАЙЗ
         If xlApp.Selection.Areas.count > 1 Then
             ' The names must be one contiguous area.
-            MsgBox("Множественное выделение не допускается!", 16, "Ошибка")
+            MsgBox("Множественное выделение не допускается!", MsgBoxStyle.Critical, "Ошибка")
             Exit Sub
 
         End If
@@ -176,7 +176,7 @@ Public Class UserForm7_10
         'XXX МЬЮЗЮСАЙЗ
         If xlApp.Selection.Rows.count > 1 Then
             ' The names must fit in one row. A single cell also passes this check.
-            MsgBox("Это должна быть строка!", 16, "Ошибка")
+            MsgBox("Это должна быть строка!", MsgBoxStyle.Critical, "Ошибка")
             Exit Sub
 
         End If
@@ -184,7 +184,7 @@ Public Class UserForm7_10
 
         'XXX ДЕБИЛЬНЫЙ ЮЗЕР 3
         If xlApp.ActiveSheet IsNot CurrentWorkSheet Then
-            MsgBox("Выделите названия наблюдений в листе с данными!", 16, "Ошибка")
+            MsgBox("Выделите названия наблюдений в листе с данными!", MsgBoxStyle.Critical, "Ошибка")
             CurrentWorkSheet.Activate()
             Exit Sub
         End If
@@ -811,7 +811,7 @@ Public Class UserForm7_10
         If RangeOfIndexesLocal Is Nothing Or RangeOfFactorsLocal Is Nothing Then
 
 
-            MsgBox("Индексы и факторы должны быть выбраны!", 16, "Ошибка")
+            MsgBox("Индексы и факторы должны быть выбраны!", MsgBoxStyle.Critical, "Ошибка")
 
             Exit Sub
 
@@ -821,7 +821,7 @@ Public Class UserForm7_10
         If RangeOfIndexesLocal.Worksheet IsNot RangeOfFactorsLocal.Worksheet Then
 
 
-            MsgBox("Индексы и факторы должны быть на одном листе!", 16, "Ошибка")
+            MsgBox("Индексы и факторы должны быть на одном листе!", MsgBoxStyle.Critical, "Ошибка")
 
             Exit Sub
 
@@ -833,7 +833,7 @@ Public Class UserForm7_10
             If RangeOfIndexesLocal.Worksheet IsNot RangeOfNamesLocal.Worksheet Then
 
 
-                MsgBox("Названия должны находиться на одном листе с индексами и факторами!", 16, "Ошибка")
+                MsgBox("Названия должны находиться на одном листе с индексами и факторами!", MsgBoxStyle.Critical, "Ошибка")
 
                 Exit Sub
 

@@ -216,50 +216,50 @@ Partial Module compute
         ' The headers go on firstEmptyRow itself. Each result row is written one row lower,
         ' because firstEmptyRow is incremented before each row is written.
         If columnFirst <> 0 Then
-            ' Chr(10) is a line feed that splits the header over several lines within the cell.
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnFirst) = "Столбец " & Chr(10) & "индекс"
+            ' vbLf splits the header over several lines within the cell.
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnFirst) = "Столбец " & vbLf & "индекс"
         End If
 
         If columnSecond <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnSecond) = "Столбец " & Chr(10) & "фактор"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnSecond) = "Столбец " & vbLf & "фактор"
         End If
 
         If columnFirstSetPoint <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnFirstSetPoint) = "Заданная " & Chr(10) & "КЧ"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnFirstSetPoint) = "Заданная " & vbLf & "КЧ"
         End If
 
 
         If columnSecondSetPoint <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnSecondSetPoint) = "Заданная " & Chr(10) & "ЭДУ"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnSecondSetPoint) = "Заданная " & vbLf & "ЭДУ"
         End If
 
         If columnFirstMinimumPolnota <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnFirstMinimumPolnota) = "Минимальная " & Chr(10) & "граница " & Chr(10) & "представительности"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnFirstMinimumPolnota) = "Минимальная " & vbLf & "граница " & vbLf & "представительности"
             sheetForResults.Columns(columnFirstMinimumPolnota).ColumnWidth = 18.14
         End If
 
         If columnSecondMinimumPolnota <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnSecondMinimumPolnota) = "Минимальная " & Chr(10) & "граница " & Chr(10) & "точности"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnSecondMinimumPolnota) = "Минимальная " & vbLf & "граница " & vbLf & "точности"
             sheetForResults.Columns(columnSecondMinimumPolnota).ColumnWidth = 11.86
         End If
 
         If columnFirstNeededKach <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnFirstNeededKach) = "Найденная " & Chr(10) & "КЧ Up"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnFirstNeededKach) = "Найденная " & vbLf & "КЧ Up"
             sheetForResults.Columns(columnFirstNeededKach).ColumnWidth = 10
         End If
 
         If columnSecondNeededKach <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnSecondNeededKach) = "Найденная " & Chr(10) & "КЧ Down"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnSecondNeededKach) = "Найденная " & vbLf & "КЧ Down"
             sheetForResults.Columns(columnSecondNeededKach).ColumnWidth = 10
         End If
 
         If columnFirstCalculatedKach <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnFirstCalculatedKach) = "Найденная " & Chr(10) & "ЭДУ Up"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnFirstCalculatedKach) = "Найденная " & vbLf & "ЭДУ Up"
             sheetForResults.Columns(columnFirstCalculatedKach).ColumnWidth = 10
         End If
 
         If columnSecondCalculatedKach <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnSecondCalculatedKach) = "Найденная " & Chr(10) & "ЭДУ Down"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnSecondCalculatedKach) = "Найденная " & vbLf & "ЭДУ Down"
             sheetForResults.Columns(columnSecondCalculatedKach).ColumnWidth = 10
         End If
 
@@ -267,53 +267,53 @@ Partial Module compute
         ' set outside the <> 0 guard, but every layout above gives it a nonzero column.
         If uf7_10.MethodForComputeBorders = 2 Then
             If columnResultantAccuracy <> 0 Then
-                sheetForResults.Cells(uf7_10.firstEmptyRow, columnResultantAccuracy) = "Результирующая " & Chr(10) & "плотность"
+                sheetForResults.Cells(uf7_10.firstEmptyRow, columnResultantAccuracy) = "Результирующая " & vbLf & "плотность"
             End If
             sheetForResults.Columns(columnResultantAccuracy).ColumnWidth = 18.14
         Else
             If columnResultantAccuracy <> 0 Then
-                sheetForResults.Cells(uf7_10.firstEmptyRow, columnResultantAccuracy) = "Результирующая " & Chr(10) & "точность"
+                sheetForResults.Cells(uf7_10.firstEmptyRow, columnResultantAccuracy) = "Результирующая " & vbLf & "точность"
             End If
             sheetForResults.Columns(columnResultantAccuracy).ColumnWidth = 18.14
         End If
 
         If columnDensityIndex <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnDensityIndex) = "Точность для " & Chr(10) & "индекса"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnDensityIndex) = "Точность для " & vbLf & "индекса"
             sheetForResults.Columns(columnDensityIndex).ColumnWidth = 12
         End If
 
         If columnDensityFactor <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnDensityFactor) = "Точность для " & Chr(10) & "фактора"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnDensityFactor) = "Точность для " & vbLf & "фактора"
             sheetForResults.Columns(columnDensityFactor).ColumnWidth = 12
         End If
 
         If columnPolnotaDownIndex <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnPolnotaDownIndex) = "Достигнутая " & Chr(10) & "граница " & Chr(10) & "представительности " & Chr(10) & "для индекса Down"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnPolnotaDownIndex) = "Достигнутая " & vbLf & "граница " & vbLf & "представительности " & vbLf & "для индекса Down"
             sheetForResults.Columns(columnPolnotaDownIndex).ColumnWidth = 18.14
         End If
 
         If columnPolnotaInsideIndex <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnPolnotaInsideIndex) = "Достигнутая " & Chr(10) & "граница " & Chr(10) & "представительности " & Chr(10) & "для индекса Inside"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnPolnotaInsideIndex) = "Достигнутая " & vbLf & "граница " & vbLf & "представительности " & vbLf & "для индекса Inside"
             sheetForResults.Columns(columnPolnotaInsideIndex).ColumnWidth = 18.14
         End If
 
         If columnPolnotaUpIndex <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnPolnotaUpIndex) = "Достигнутая " & Chr(10) & "граница " & Chr(10) & "представительности " & Chr(10) & "для индекса Up"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnPolnotaUpIndex) = "Достигнутая " & vbLf & "граница " & vbLf & "представительности " & vbLf & "для индекса Up"
             sheetForResults.Columns(columnPolnotaUpIndex).ColumnWidth = 18.14
         End If
 
         If columnPolnotaDownFactor <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnPolnotaDownFactor) = "Достигнутая " & Chr(10) & "граница " & Chr(10) & "представительности " & Chr(10) & "для фактора Down"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnPolnotaDownFactor) = "Достигнутая " & vbLf & "граница " & vbLf & "представительности " & vbLf & "для фактора Down"
             sheetForResults.Columns(columnPolnotaDownFactor).ColumnWidth = 18.14
         End If
 
         If columnPolnotaInsideFactor <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnPolnotaInsideFactor) = "Достигнутая " & Chr(10) & "граница " & Chr(10) & "представительности " & Chr(10) & "для фактора Inside"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnPolnotaInsideFactor) = "Достигнутая " & vbLf & "граница " & vbLf & "представительности " & vbLf & "для фактора Inside"
             sheetForResults.Columns(columnPolnotaInsideFactor).ColumnWidth = 18.14
         End If
 
         If columnPolnotaUpFactor <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnPolnotaUpFactor) = "Достигнутая " & Chr(10) & "граница " & Chr(10) & "представительности " & Chr(10) & "для фактора Up"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnPolnotaUpFactor) = "Достигнутая " & vbLf & "граница " & vbLf & "представительности " & vbLf & "для фактора Up"
             sheetForResults.Columns(columnPolnotaUpFactor).ColumnWidth = 18.14
         End If
 
@@ -330,22 +330,22 @@ Partial Module compute
         End If
 
         If columnResultantDensity <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnResultantDensity) = "Плотность " & Chr(10) & "для индекса"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnResultantDensity) = "Плотность " & vbLf & "для индекса"
             sheetForResults.Columns(columnResultantDensity).ColumnWidth = 12
         End If
 
         If columnAccuracyForFactor <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnAccuracyForFactor) = "Плотность " & Chr(10) & "для фактора"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnAccuracyForFactor) = "Плотность " & vbLf & "для фактора"
             sheetForResults.Columns(columnAccuracyForFactor).ColumnWidth = 12
         End If
 
         If columnEDGinIndex <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnEDGinIndex) = "ЭБГ для " & Chr(10) & "индекса"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnEDGinIndex) = "ЭБГ для " & vbLf & "индекса"
             sheetForResults.Columns(columnEDGinIndex).ColumnWidth = 9
         End If
 
         If columnEDGinFactor <> 0 Then
-            sheetForResults.Cells(uf7_10.firstEmptyRow, columnEDGinFactor) = "ЭБГ для " & Chr(10) & "фактора"
+            sheetForResults.Cells(uf7_10.firstEmptyRow, columnEDGinFactor) = "ЭБГ для " & vbLf & "фактора"
             sheetForResults.Columns(columnEDGinFactor).ColumnWidth = 9
         End If
 

@@ -94,7 +94,7 @@ Partial Module compute
 
     Public ComputeIsOver As Boolean = False
     Public numRowsForChart As Long = 26
-    Public Forms(20) As Object
+    Public Forms(CountForms - 1) As Object
 
     Public uf1 As New UserForm1
     Public uf2 As New UserForm2
@@ -123,25 +123,25 @@ Partial Module compute
 
     Public Sub Initialize()
         xlApp = CreateObject("Excel.Application")
-        Forms(0) = uf1
-        Forms(1) = uf2
-        Forms(2) = uf22
-        Forms(3) = uf3
-        Forms(4) = uf4
-        Forms(5) = uf5
-        Forms(7) = uf7
-        Forms(8) = uf8
-        Forms(9) = ufp
-        Forms(10) = uf9
-        Forms(11) = uf10
-        Forms(12) = uf11
-        Forms(13) = uf12
-        Forms(14) = uf13
-        Forms(15) = uf14
-        Forms(16) = uf7_10
-        Forms(18) = uf4_7
-        Forms(19) = uff
-        Forms(20) = wait
+        Forms(Forms_.UserForm1_) = uf1
+        Forms(Forms_.UserForm2_) = uf2
+        Forms(Forms_.UserForm22_) = uf22
+        Forms(Forms_.UserForm3_) = uf3
+        Forms(Forms_.UserForm4_) = uf4
+        Forms(Forms_.UserForm5_) = uf5
+        Forms(Forms_.UserForm7_) = uf7
+        Forms(Forms_.UserForm8_) = uf8
+        Forms(Forms_.UserFormWorkOfProcedure_) = ufp
+        Forms(Forms_.UserForm9_) = uf9
+        Forms(Forms_.UserForm10_) = uf10
+        Forms(Forms_.UserForm11_) = uf11
+        Forms(Forms_.UserForm12_) = uf12
+        Forms(Forms_.UserForm13_) = uf13
+        Forms(Forms_.UserForm14_) = uf14
+        Forms(Forms_.UserForm7_10_) = uf7_10
+        Forms(Forms_.UserForm4_7) = uf4_7
+        Forms(Forms_.UserFormF_) = uff
+        Forms(Forms_.UserFormWait) = wait
 
         Algorithm = Algorithm_.Algorithm3_3
 
