@@ -430,7 +430,7 @@ Partial Module compute
 
                 ''Так как выполняется много действий то обновляем проценты каждую строку
                 ''Обновляем сообщение о проценте выполнения
-                procent = CInt((doneComputes + 0.0) / (numActualComputes + 0.0) * 100)
+                procent = CInt(doneComputes / numActualComputes * 100)
                 ' DoEvents lets the progress form process the cancel click that sets BreakCompute.
                 Application.DoEvents()
                 ' The progress form is refreshed only when the whole percent changes, to keep
@@ -691,7 +691,7 @@ Partial Module compute
                     doneComputes = doneComputes + 1
                     ' Progress advances once per finished mode, not once per pair. Cancelling is
                     ' therefore checked after each mode, and again at the start of the next pair.
-                    procent = CInt((doneComputes + 0.0) / (numActualComputes + 0.0) * 100)
+                    procent = CInt(doneComputes / numActualComputes * 100)
                     Application.DoEvents()
                     If procent <> rProcent Then
                         rProcent = procent
@@ -906,7 +906,7 @@ Partial Module compute
                     ''После создания очередного графика обновляем проценты. В конце вычислений для цикла индексов так как на это не
                     ''хватает времени
                     doneComputes = doneComputes + 1
-                    procent = CInt((doneComputes + 0.0) / (numActualComputes + 0.0) * 100)
+                    procent = CInt(doneComputes / numActualComputes * 100)
                     Application.DoEvents()
                     If procent <> rProcent Then
                         rProcent = procent
@@ -1213,7 +1213,7 @@ Partial Module compute
                     ''После создания очередного графика обновляем проценты. В конце вычислений для цикла индексов так как на это не
                     ''хватает времени
                     doneComputes = doneComputes + 1
-                    procent = CInt((doneComputes + 0.0) / (numActualComputes + 0.0) * 100)
+                    procent = CInt(doneComputes / numActualComputes * 100)
                     Application.DoEvents()
                     If procent <> rProcent Then
                         rProcent = procent

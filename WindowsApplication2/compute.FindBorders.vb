@@ -594,28 +594,28 @@ Partial Module compute
         Else
             ' With alpha above zero, passing this test means all three groups are non-empty. The
             ' divisions by oasoc counts below then have non-zero denominators.
-            If (((oasoc_number_left + 0.0) / (numRows + 0.0)) < alpha) Or _
-                (((oasoc_number_inside + 0.0) / (numRows + 0.0)) < alpha) Or _
-                (((oasoc_number_right + 0.0) / (numRows + 0.0)) < alpha) Then
+            If ((oasoc_number_left / numRows) < alpha) Or _
+                ((oasoc_number_inside / numRows) < alpha) Or _
+                ((oasoc_number_right / numRows) < alpha) Then
                 checkConditions_2in1 = -1
             Else
                 ' Mode 1 requires the hit rate inside the band to reach beta. Mode 2 requires the
                 ' hit rate among the rows outside the band to reach beta.
-                If (((RL_or_EDY = 1) AndAlso (((bns_number_useInCompute + 0.0) / (oasoc_number_inside + 0.0)) < beta)) _
-                    OrElse ((RL_or_EDY = 2) AndAlso (((bns_number_noUseInCompute - bns_number_useInCompute + 0.0) / (oasoc_number_left + oasoc_number_right + 0.0)) < beta))) Then
+                If (((RL_or_EDY = 1) AndAlso ((bns_number_useInCompute / oasoc_number_inside) < beta)) _
+                    OrElse ((RL_or_EDY = 2) AndAlso (((bns_number_noUseInCompute - bns_number_useInCompute) / (oasoc_number_left + oasoc_number_right)) < beta))) Then
                     checkConditions_2in1 = -1
                 Else
                     If (test_border = 1) Then
                         If (RL_or_EDY = 1) Then
-                            checkConditions_2in1 = (bns_number_useInCompute + 0.0) / (oasoc_number_inside + 0.0)
+                            checkConditions_2in1 = bns_number_useInCompute / oasoc_number_inside
                         ElseIf (RL_or_EDY = 2) Then
-                            checkConditions_2in1 = (bns_number_noUseInCompute - bns_number_useInCompute + 0.0) / (oasoc_number_left + oasoc_number_right + 0.0)
+                            checkConditions_2in1 = (bns_number_noUseInCompute - bns_number_useInCompute) / (oasoc_number_left + oasoc_number_right)
                         End If
                     Else
                         If (RL_or_EDY = 1) Then
                             ' Example: an inside hit rate of 0.75, a noUseInCompute column from 2
                             ' to 12 and border 7 give 0.75 × 5 / 10 = 0.375.
-                            checkConditions_2in1 = ((bns_number_useInCompute + 0.0) / (oasoc_number_inside + 0.0)) * ((border - test_factor_index) / (test_factor_max - test_factor_index))
+                            checkConditions_2in1 = (bns_number_useInCompute / oasoc_number_inside) * ((border - test_factor_index) / (test_factor_max - test_factor_index))
                         ElseIf (RL_or_EDY = 2) Then
                             ' In mode 2 the two outer-width sums in this expression are the same
                             ' terms in a different order, so they cancel whenever they are
@@ -623,24 +623,24 @@ Partial Module compute
                             ' (noUseInCompute max − min) / (border − min). The numerator is a
                             ' count, not a rate. Example: 6 outside hits, a column spanning 2 to
                             ' 12 and border 7 give 6 × 10 / 5 = 12.
-                            checkConditions_2in1 = ((bns_number_noUseInCompute - bns_number_useInCompute + 0.0) / ((border - test_factor_index) * (test_major_index_max - border_most_left + (border_most_right - test_major_index_min)) / _
+                            checkConditions_2in1 = ((bns_number_noUseInCompute - bns_number_useInCompute) / ((border - test_factor_index) * (test_major_index_max - border_most_left + (border_most_right - test_major_index_min)) / _
                                                                                                         ((test_factor_max - test_factor_index) * (border_most_right - test_major_index_min + (test_major_index_max - border_most_left)))))
                         End If
                     End If
 
                     If (RL_or_EDY = 1) Then
-                        beta_out = ((bns_number_useInCompute + 0.0) / (oasoc_number_inside + 0.0))
+                        beta_out = (bns_number_useInCompute / oasoc_number_inside)
                     ElseIf (RL_or_EDY = 2) Then
-                        beta_out = ((bns_number_noUseInCompute - bns_number_useInCompute + 0.0) / (oasoc_number_left + oasoc_number_right + 0.0)) 'тут использ объем не учитывается, а остальные значения одинаковы, 
+                        beta_out = ((bns_number_noUseInCompute - bns_number_useInCompute) / (oasoc_number_left + oasoc_number_right)) 'тут использ объем не учитывается, а остальные значения одинаковы, 
                         'так что не проблема, то что они остаются старые
                     End If
 
                     ' These outputs are set only on acceptance. After a -1 result the ByRef
                     ' outputs still hold values from an earlier call, so callers must read them
                     ' only when the result is not -1.
-                    alpha_up = (oasoc_number_left + 0.0) / (numRows + 0.0)
-                    alpha_inside = (oasoc_number_inside + 0.0) / (numRows + 0.0)
-                    alpha_down = (oasoc_number_right + 0.0) / (numRows + 0.0)
+                    alpha_up = oasoc_number_left / numRows
+                    alpha_inside = oasoc_number_inside / numRows
+                    alpha_down = oasoc_number_right / numRows
                 End If
             End If
         End If
@@ -802,23 +802,23 @@ Partial Module compute
         If (N = 0) Then
             checkConditions = -1
         Else
-            If ((n_store + 0.0) / (N + 0.0) < beta) Then
+            If (n_store / N < beta) Then
                 checkConditions = -1
             Else
-                If (((N + 0.0) / (numRows + 0.0)) < alpha) Then
+                If ((N / numRows) < alpha) Then
                     checkConditions = -1
                 Else
                     If (test_border = 1) Then
-                        currQuality = (n_store + 0.0) / (N + 0.0)
+                        currQuality = n_store / N
                     Else
                         ' For test_border other than 1, the hit rate is scaled by (max − min) /
                         ' (max − border) of the noUseInCompute column. Example: a hit rate of 0.8,
                         ' a column from 0 to 10 and border 6 give 0.8 × 10 / 4 = 2.0, so scores
                         ' can exceed 1.
-                        currQuality = ((n_store + 0.0) / (N + 0.0)) * ((test_border2_decreas - test_factor_min) / (test_border2_decreas - border))
+                        currQuality = (n_store / N) * ((test_border2_decreas - test_factor_min) / (test_border2_decreas - border))
                     End If
-                    beta_out = (n_store + 0.0) / (N + 0.0)
-                    alpha_out = (N + 0.0) / (numRows + 0.0)
+                    beta_out = n_store / N
+                    alpha_out = N / numRows
 
                     ' Every accepted candidate writes its score at (row, column) and its cut at
                     ' (row, column + 1), not only the best one. It also advances the caller's row,

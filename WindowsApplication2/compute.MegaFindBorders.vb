@@ -51,7 +51,7 @@ Partial Module compute
             Next
             ' Share of rows with factor below fborder_1 whose index lies strictly inside the
             ' window: 8 of 10 gives 0.8. If no row is below fborder_1, this is 0/0 and gives NaN.
-            FullPolnota = (n_bi + 0) / (n_b + 0)
+            FullPolnota = n_bi / n_b
         ElseIf numAlg = 3 And RL_or_EDY = 2 Then
             If fborder_1 = 0 And iborder_1 = 0 Then
                 iborder_1 = iborder_2
@@ -94,7 +94,7 @@ Partial Module compute
             ' Among rows with index below iborder_1, the share with factor above fborder_2 or
             ' below fborder_1. For example, 6 + 4 of 20 gives 0.5. Values equal to a border count
             ' in neither group.
-            FullPolnota = (nr_i + nr + 0) / (n + 0)
+            FullPolnota = (nr_i + nr) / n
         End If
     End Function
 
@@ -206,7 +206,7 @@ Partial Module compute
 
             For i = 1 To numRows
                 ' Percent of rows done, e.g. row 250 of 1000 gives 25.
-                procent = CInt(((i + 0) / (numRows + 0)) * 100)
+                procent = CInt((i / numRows) * 100)
                 Application.DoEvents()
                 If procent <> -1 Then
                     InitializeForms.UpdateUserFormProcess(RemainTime(TimeOfBeginOfCompute, i, numRows))
@@ -402,7 +402,7 @@ Partial Module compute
         ' keep their values, and the failing one is left at -1.
         If b_need_alpha_down_f = True Then
             alpha_down_f = (-1)
-            res = ((array_ni_nf(0, 0) + array_ni_nf(1, 0) + array_ni_nf(2, 0) + 0) / (size + 0))
+            res = ((array_ni_nf(0, 0) + array_ni_nf(1, 0) + array_ni_nf(2, 0)) / size)
             If res < alpha Then
                 checkConditions_test = (-1)
                 Exit Function
@@ -412,7 +412,7 @@ Partial Module compute
         End If
         If b_need_alpha_inside_f = True Then
             alpha_inside_f = (-1)
-            res = ((array_ni_nf(0, 1) + array_ni_nf(1, 1) + array_ni_nf(2, 1) + 0) / (size + 0))
+            res = ((array_ni_nf(0, 1) + array_ni_nf(1, 1) + array_ni_nf(2, 1)) / size)
             If res < alpha Then
                 checkConditions_test = (-1)
                 Exit Function
@@ -422,7 +422,7 @@ Partial Module compute
         End If
         If b_need_alpha_up_f = True Then
             alpha_up_f = (-1)
-            res = ((array_ni_nf(0, 2) + array_ni_nf(1, 2) + array_ni_nf(2, 2) + 0) / (size + 0))
+            res = ((array_ni_nf(0, 2) + array_ni_nf(1, 2) + array_ni_nf(2, 2)) / size)
             If res < alpha Then
                 checkConditions_test = (-1)
                 Exit Function
@@ -432,7 +432,7 @@ Partial Module compute
         End If
         If b_need_alpha_down_i = True Then
             alpha_down_i = (-1)
-            res = ((array_ni_nf(0, 0) + array_ni_nf(0, 1) + array_ni_nf(0, 2) + 0) / (size + 0))
+            res = ((array_ni_nf(0, 0) + array_ni_nf(0, 1) + array_ni_nf(0, 2)) / size)
             If res < alpha Then
                 checkConditions_test = (-1)
                 Exit Function
@@ -442,7 +442,7 @@ Partial Module compute
         End If
         If b_need_alpha_inside_i = True Then
             alpha_inside_i = (-1)
-            res = ((array_ni_nf(1, 0) + array_ni_nf(1, 1) + array_ni_nf(1, 2) + 0) / (size + 0))
+            res = ((array_ni_nf(1, 0) + array_ni_nf(1, 1) + array_ni_nf(1, 2)) / size)
             If res < alpha Then
                 checkConditions_test = (-1)
                 Exit Function
@@ -452,7 +452,7 @@ Partial Module compute
         End If
         If b_need_alpha_up_i = True Then
             alpha_up_i = (-1)
-            res = ((array_ni_nf(2, 0) + array_ni_nf(2, 1) + array_ni_nf(2, 2) + 0) / (size + 0))
+            res = ((array_ni_nf(2, 0) + array_ni_nf(2, 1) + array_ni_nf(2, 2)) / size)
             If res < alpha Then
                 checkConditions_test = (-1)
                 Exit Function
@@ -463,7 +463,7 @@ Partial Module compute
         If b_need_beta_i = True Then
             beta_i = (-1)
             ' Share of rows with index inside its interval whose factor is also inside.
-            res = ((array_ni_nf(1, 1) + 0) / (array_ni_nf(1, 0) + array_ni_nf(1, 1) + array_ni_nf(1, 2) + 0))
+            res = (array_ni_nf(1, 1) / (array_ni_nf(1, 0) + array_ni_nf(1, 1) + array_ni_nf(1, 2)))
             If res < beta Then
                 checkConditions_test = (-1)
                 Exit Function
@@ -475,7 +475,7 @@ Partial Module compute
             beta_f = (-1)
             ' Among rows whose factor is outside its interval, the share whose index is also
             ' outside.
-            res = ((array_ni_nf(0, 2) + array_ni_nf(2, 2) + array_ni_nf(2, 0) + array_ni_nf(0, 0) + 0) / (array_ni_nf(0, 2) + array_ni_nf(2, 2) + array_ni_nf(2, 0) + array_ni_nf(0, 0) + array_ni_nf(1, 2) + array_ni_nf(1, 0) + 0))
+            res = ((array_ni_nf(0, 2) + array_ni_nf(2, 2) + array_ni_nf(2, 0) + array_ni_nf(0, 0)) / (array_ni_nf(0, 2) + array_ni_nf(2, 2) + array_ni_nf(2, 0) + array_ni_nf(0, 0) + array_ni_nf(1, 2) + array_ni_nf(1, 0)))
             If res < beta Then
                 checkConditions_test = (-1)
                 Exit Function
@@ -541,10 +541,10 @@ Partial Module compute
         If index_or_factor = "index" Then
             ' Among rows with factor inside, the share with index also inside. If no row has
             ' factor inside, this is 0/0 and gives NaN.
-            MEGAPolnota = (array_ni_nf(1, 1) + 0) / (array_ni_nf(1, 1) + array_ni_nf(0, 1) + array_ni_nf(2, 1) + 0)
+            MEGAPolnota = array_ni_nf(1, 1) / (array_ni_nf(1, 1) + array_ni_nf(0, 1) + array_ni_nf(2, 1))
         ElseIf index_or_factor = "factor" Then
             ' Among rows with index outside, the share with factor also outside.
-            MEGAPolnota = ((array_ni_nf(0, 2) + array_ni_nf(2, 2) + array_ni_nf(2, 0) + array_ni_nf(0, 0) + 0) / (array_ni_nf(0, 2) + array_ni_nf(2, 2) + array_ni_nf(2, 0) + array_ni_nf(0, 0) + array_ni_nf(0, 1) + array_ni_nf(2, 1) + 0))
+            MEGAPolnota = ((array_ni_nf(0, 2) + array_ni_nf(2, 2) + array_ni_nf(2, 0) + array_ni_nf(0, 0)) / (array_ni_nf(0, 2) + array_ni_nf(2, 2) + array_ni_nf(2, 0) + array_ni_nf(0, 0) + array_ni_nf(0, 1) + array_ni_nf(2, 1)))
         End If
     End Function
     Function MEGAFindBorders(ByVal numRows As Long, _

@@ -117,7 +117,7 @@ Partial Module compute
         ' Share of rows passing the first test whose other column also exceeds its border. For
         ' example, 4 passing rows with 3 above the border give 0.75. With no passing row this is
         ' 0/0 in Double, so the result is NaN.
-        Polnota = (sozp + 0.0) / (sozt + 0.0)
+        Polnota = sozp / sozt
     End Function
 
     Public Function CopyDataOfAnalisys(ByRef rng_1 As Excel.Range, ByRef rng_2 As Excel.Range, ByRef names As Excel.Range, ByVal firstrow As Long, ByVal firstcolumn As Long)

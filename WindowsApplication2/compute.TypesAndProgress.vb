@@ -88,7 +88,7 @@ Partial Module compute
         ' Remaining time is elapsed time per finished operation times the operations left; for
         ' example, 30 s for 10 of 61 gives 30 / 10 * 51 = 153 s, shown as "2 мин. 33 сек.". The
         ' Long assignment rounds the result.
-        Dim time As Long = spTime.TotalSeconds / (ufp.countOperation + 0.0) * (ufp.fullCountOperation - ufp.countOperation + 0.0)
+        Dim time As Long = spTime.TotalSeconds / ufp.countOperation * (ufp.fullCountOperation - ufp.countOperation)
         ' Calls beyond fullCountOperation make the estimate negative, so it is clamped to 0.
         If time < 0 Then
             time = 0
@@ -106,7 +106,7 @@ Partial Module compute
         time = time Mod 60
         ufp.LabelTime.Text &= time & " сек."
 
-        countSecondOfFulCount = (ufp.countOperation + 0.0) / (ufp.fullCountOperation + 0.0) * 100.0
+        countSecondOfFulCount = ufp.countOperation / ufp.fullCountOperation * 100.0
         ' The percent is capped at 100 because calls can outnumber fullCountOperation.
         If countSecondOfFulCount >= 100 Then
             countSecondOfFulCount = 100

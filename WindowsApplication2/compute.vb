@@ -344,7 +344,7 @@ Partial Module compute
     ''' negative result (num &gt; allnum) is clamped to 0.
     ''' </summary>
     Public Function RemainTime(ByVal beginTime As DateTime, ByVal num As Long, ByVal allnum As Long) As Double
-        RemainTime = Date.Now.Subtract(beginTime).TotalSeconds / (num + 0.0R) * (allnum - num + 0.0R)
+        RemainTime = Date.Now.Subtract(beginTime).TotalSeconds / num * (allnum - num)
         If RemainTime < 0 Then
             RemainTime = 0
         End If
