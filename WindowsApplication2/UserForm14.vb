@@ -325,9 +325,7 @@ Public Class UserForm14
         End If
 
         ' RenameGroup returns False when the new name is not accepted; then nothing else changes.
-        Dim zzz As Boolean = RenameGroup(uf14.ListBoxGroups.SelectedItem, uf14.TextBoxNameOfGroup.Text)
-
-        If zzz = False Then
+        If RenameGroup(uf14.ListBoxGroups.SelectedItem, uf14.TextBoxNameOfGroup.Text) = False Then
             MsgBox("Выберите другое имя группы")
         Else
             If Not uf14.AddedGroups Is Nothing Then

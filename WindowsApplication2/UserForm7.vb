@@ -506,8 +506,6 @@ Public Class UserForm7
         BreakFunction = False
         RangeOfDataForCheck = RangeOfIndexesLocal
         IDOfData = 2
-        Dim tmpTime
-        tmpTime = TimeSerial(Hour(Now), Minute(Now), Second(Now) + 1)
         timer1 = New Timer
         timer1.Interval = 1000
         timer1.Enabled = True
@@ -530,8 +528,6 @@ Public Class UserForm7
         BreakFunction = False
         RangeOfDataForCheck = RangeOfFactorsLocal
         IDOfData = 3
-        Dim tmpTime
-        tmpTime = TimeSerial(Hour(Now), Minute(Now), Second(Now) + 1)
         timer1 = New Timer
         timer1.Interval = 1000
         timer1.Enabled = True

@@ -408,9 +408,7 @@ Partial Module compute
     End Function
 
     Public Function QuitMessage() As DialogResult
-        Dim QuitMess As DialogResult
-        QuitMess = MessageBox.Show("Вы действительно хотите завершить работу с приложением?", "Завершение работы", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
-        Return QuitMess
+        Return MessageBox.Show("Вы действительно хотите завершить работу с приложением?", "Завершение работы", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
     End Function
 
     Public Sub WorkbookActivate(ByVal wb As Excel.Workbook)
