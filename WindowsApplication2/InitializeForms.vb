@@ -804,7 +804,7 @@ Partial Module InitializeForms
         ' and three indexes give 7.
         compute.GetEmptyRowColumnForDataForResult(compute.MaximumFromTwo(count_factors + count_indexes, 3), first_row, first_col)
 
-        compute.CopyDataOfAnalisys(compute.RangeOfIndexes, compute.RangeOfFactors, compute.RangeOfNames, first_row, first_col)
+        compute.CopyDataOfAnalysis(compute.RangeOfIndexes, compute.RangeOfFactors, compute.RangeOfNames, first_row, first_col)
         compute.SaveInfForDataForResult(compute.MaximumFromTwo(count_factors + count_indexes, 3), compute.RangeOfIndexes.Rows.Count + 1, compute.RangeOfIndexes.Rows.Count, compute.CountAllColumns(compute.RangeOfFactors), compute.CountAllColumns(compute.RangeOfIndexes))
 
         ' инициализация диапазона данных, необходимых для построения анаморфозы
@@ -980,7 +980,7 @@ Partial Module InitializeForms
     End Sub
 
     '------------------------------ InitializeUserFormN -------------------------
-    Public Sub InitializeUserFrom11(ByVal label As String, ByVal str As String)
+    Public Sub InitializeUserForm11(ByVal label As String, ByVal str As String)
         compute.uf11.Text = label
         compute.uf11.RichTextBoxStatusMore.Text = str
     End Sub
@@ -1092,7 +1092,7 @@ Partial Module InitializeForms
 
     End Sub
     ' -- Вызывается при нажатии на кнопку ОК
-    Public Sub UnitializeUserForm13()
+    Public Sub UninitializeUserForm13()
         Dim i As Long
         ' очищаем все за собой
         For i = compute.uf13.Controls.Count - 1 To 2 Step -1
@@ -1270,14 +1270,14 @@ Partial Module InitializeForms
     End Sub
 
     Public Sub InitializeCompute_1()
-        Dim last_column_main, first_column_correlation, count_second_group_cow, count_first_group_cow_for_correlation As Integer
-        Dim count_first_group_cow As Integer = 1
-        count_second_group_cow = 5
-        count_first_group_cow_for_correlation = 1
-        ' индекс столбцов для основной задачи: 1 группа от 1 до count_second_group_cow
-        last_column_main = count_second_group_cow
+        Dim last_column_main, first_column_correlation, count_second_group_col, count_first_group_col_for_correlation As Integer
+        Dim count_first_group_col As Integer = 1
+        count_second_group_col = 5
+        count_first_group_col_for_correlation = 1
+        ' индекс столбцов для основной задачи: 1 группа от 1 до count_second_group_col
+        last_column_main = count_second_group_col
         ' индекс столбцов для корреляционной задачи
-        first_column_correlation = count_first_group_cow_for_correlation + 1
+        first_column_correlation = count_first_group_col_for_correlation + 1
     End Sub
 
     '---------------------------- (номер -2 в update...)

@@ -9,7 +9,7 @@ Public Class UserForm13
 
         'Скрытие формы №13, освобождение памяти, выделенной под форму №13, отображение предыдущей формы (7, 8, 9, 10)
         uf13.Hide()
-        Call UnitializeUserForm13()
+        Call UninitializeUserForm13()
         uf7_10.EnableCommandButtonNext()
         Call InitializeForm(ParentForm_)
         Forms(ParentForm_).Show()
@@ -75,7 +75,7 @@ Public Class UserForm13
         End If
         'Скрытие формы №13, освобождение памяти, выделенной под форму №13, отображение следующей формы
         uf13.Hide()
-        Call UnitializeUserForm13()
+        Call UninitializeUserForm13()
         uf7_10.EnableCommandButtonNext()
         Call InitializeForm(NextForm_)
         Forms(NextForm_).Show()

@@ -382,7 +382,7 @@ Public Class UserForm14
 
         uf11.CommandButtonOK.Text = "Закрыть"
 
-        InitializeUserFrom11("Описание группы <" + Groups(ss).name + ">", msg)
+        InitializeUserForm11("Описание группы <" + Groups(ss).name + ">", msg)
         uf11.Show()
 
     End Sub

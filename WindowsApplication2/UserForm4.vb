@@ -108,7 +108,7 @@ Public Class UserForm4
             Next
 
             ' Runs only after every row has been cleared or trimmed, so it sees the reduced table.
-            c()    'Вызов процедуры вычисления
+            ComputeAlgorithm1()    'Вызов процедуры вычисления
 
         End If
     End Sub

@@ -9,7 +9,7 @@ Public Class UserForm4_7
     End Sub
 
     ''' <summary>
-    ''' OK needs a chosen data range. UpdataEnableCommandButtons may change this later from the box
+    ''' OK needs a chosen data range. UpdateEnableCommandButtons may change this later from the box
     ''' colors.
     ''' </summary>
     Public Sub EnableCommandButtonOK()
@@ -164,7 +164,7 @@ Public Class UserForm4_7
         CurrentWorkSheet.Activate()
         ' This runs after EnableCommandButtonOK and sets OK again from the box colors, so its
         ' result is the one that stays.
-        UpdataEnableCommandButtons()
+        UpdateEnableCommandButtons()
         CurrentWorkSheet.Cells(1, 1).Select()
         If flagBehindForm Then
             uf4_7.Show()
@@ -181,7 +181,7 @@ Public Class UserForm4_7
         uf4_7.GroupBox3.Enabled = False
         uf4_7.GroupBox4.Enabled = False
         uf4_7.GroupBox5.Enabled = False
-        UpdataEnableCommandButtons()
+        UpdateEnableCommandButtons()
         uf4_7.Refresh()
     End Sub
 #End Region
@@ -320,7 +320,7 @@ Public Class UserForm4_7
                 NewWSWithDataForLame.paste()
 
             End If
-            c()
+            ComputeAlgorithm1()
         End If
     End Sub
 #End Region
@@ -464,7 +464,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
         ' After clearing, a default mark over column A is rebuilt from A1, and SelectMark_Click
         ' then shows the status as not selected again.
         SelectMark_Click()
-        UpdataEnableCommandButtons()
+        UpdateEnableCommandButtons()
     End Sub
 
     Private Sub CommandButtonCancel_Click _
@@ -506,7 +506,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
             uf4_7.TextBoxDeleteElements.BackColor = Color.FromArgb(255, 0, 0)
         End If
 
-        UpdataEnableCommandButtons()
+        UpdateEnableCommandButtons()
     End Sub
 
     Private Sub TextBoxDeleteElements_EnabledChanged( _
@@ -520,7 +520,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
         Else
             uf4_7.TextBoxDeleteElements.BackColor = SystemColors.Control
         End If
-        UpdataEnableCommandButtons()
+        UpdateEnableCommandButtons()
     End Sub
 
     Private Sub TextBoxDeleteElementsDefault_EnabledChanged( _
@@ -540,7 +540,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
         Else
             uf4_7.TextBoxDeleteElementsDefault.BackColor = SystemColors.Control
         End If
-        UpdataEnableCommandButtons()
+        UpdateEnableCommandButtons()
     End Sub
 
     Private Sub TextBoxDeleteData_TextChanged( _
@@ -557,7 +557,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
         Else
             uf4_7.TextBoxDeleteData.BackColor = Color.FromArgb(255, 0, 0)
         End If
-        UpdataEnableCommandButtons()
+        UpdateEnableCommandButtons()
     End Sub
 
     Private Sub TextBoxDeleteData_EnabledChanged( _
@@ -570,7 +570,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
         Else
             uf4_7.TextBoxDeleteData.BackColor = SystemColors.Control
         End If
-        UpdataEnableCommandButtons()
+        UpdateEnableCommandButtons()
     End Sub
 
     Private Sub TextBoxDeleteDataDefault_EnabledChanged( _
@@ -583,7 +583,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
         Else
             uf4_7.TextBoxDeleteDataDefault.BackColor = SystemColors.Control
         End If
-        UpdataEnableCommandButtons()
+        UpdateEnableCommandButtons()
     End Sub
 
     Private Sub RadioButtonDeleteElements_EnabledChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButtonDeleteElements.EnabledChanged
@@ -657,7 +657,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
         Else
             uf4_7.TextBoxNElements.BackColor = Color.FromArgb(255, 0, 0)
         End If
-        UpdataEnableCommandButtons()
+        UpdateEnableCommandButtons()
     End Sub
 
     Private Sub TextBoxNElements_EnabledChanged( _
@@ -670,7 +670,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
         Else
             uf4_7.TextBoxNElements.BackColor = SystemColors.Control
         End If
-        UpdataEnableCommandButtons()
+        UpdateEnableCommandButtons()
     End Sub
 
     Private Sub TextBoxNElements_DoubleClick( _
@@ -1009,11 +1009,11 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
         ' The new chart is taken to be the last drawing object on the data sheet. It is moved to
         ' A1, and the second chart to row 28.
         idcht = CurrentWorkSheet.DrawingObjects.Count
-        Dim anyvar As Object
-        anyvar = CurrentWorkSheet.DrawingObjects(idcht)
-        anyvar.Left = CurrentWorkSheet.Cells(1, 1).Left
-        anyvar.Top = CurrentWorkSheet.Cells(1, 1).Top
-        anyvar = Nothing
+        Dim firstChartObject As Object
+        firstChartObject = CurrentWorkSheet.DrawingObjects(idcht)
+        firstChartObject.Left = CurrentWorkSheet.Cells(1, 1).Left
+        firstChartObject.Top = CurrentWorkSheet.Cells(1, 1).Top
+        firstChartObject = Nothing
 
 
 
@@ -1025,11 +1025,11 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
             Excel.XlRowCol.xlColumns)
         CurrentCht2 = cht.Location(Excel.XlChartLocation.xlLocationAsObject, CurrentWorkSheet.Name)
         idcht2 = CurrentWorkSheet.DrawingObjects.Count
-        Dim anyvar2 As Object
-        anyvar2 = CurrentWorkSheet.DrawingObjects(idcht2)
-        anyvar2.Left = CurrentWorkSheet.Cells(28, 1).Left
-        anyvar2.Top = CurrentWorkSheet.Cells(28, 1).Top
-        anyvar2 = Nothing
+        Dim secondChartObject As Object
+        secondChartObject = CurrentWorkSheet.DrawingObjects(idcht2)
+        secondChartObject.Left = CurrentWorkSheet.Cells(28, 1).Left
+        secondChartObject.Top = CurrentWorkSheet.Cells(28, 1).Top
+        secondChartObject = Nothing
         CurrentWorkSheet.Cells(1, 1).Select()
         If flagBehindForm Then
             uf4_7.Show()
@@ -1315,7 +1315,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
         Else
             uf4_7.TextBoxDeleteDataDefault.BackColor = Color.FromArgb(255, 0, 0)
         End If
-        UpdataEnableCommandButtons()
+        UpdateEnableCommandButtons()
     End Sub
 
     ''' <summary>
@@ -1325,7 +1325,7 @@ InitializeUserForm14(RangeOfGroupLocal, "Выберите группы")
     ''' is set to SystemColors.Control, so an unused threshold never blocks. The two default boxes
     ''' are not checked here.
     ''' </summary>
-    Private Sub UpdataEnableCommandButtons()
+    Private Sub UpdateEnableCommandButtons()
         'BADBADBAD (connected to COLORS)
         If uf4_7.TextBoxDeleteElements.BackColor.Equals(Color.FromArgb(255, 0, 0)) Or _
       uf4_7.TextBoxDeleteData.BackColor.Equals(Color.FromArgb(255, 0, 0)) Or _

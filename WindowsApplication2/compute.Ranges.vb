@@ -23,12 +23,12 @@ Partial Module compute
     ''' Row iterator: pass prevArea 0 to start. After the last row of the last area it returns
     ''' Nothing and sets both outputs to 0.
     ''' </summary>
-    Public Function GetRowCool(ByRef rng As Excel.Range, ByVal prevArea As Long, ByVal prevRow As Long, ByRef newArea As Long, ByRef newRow As Long) As Excel.Range
+    Public Function GetNextRow(ByRef rng As Excel.Range, ByVal prevArea As Long, ByVal prevRow As Long, ByRef newArea As Long, ByRef newRow As Long) As Excel.Range
 
         If prevArea = 0 Then
             newArea = 1
             newRow = 1
-            GetRowCool = rng.Areas(newArea).Rows(newRow)
+            GetNextRow = rng.Areas(newArea).Rows(newRow)
         Else
             If prevRow = rng.Areas(prevArea).Rows.Count Then
                 newArea = prevArea + 1
@@ -36,15 +36,15 @@ Partial Module compute
                 If newArea > rng.Areas.Count Then
                     newArea = 0
                     newRow = 0
-                    GetRowCool = Nothing
+                    GetNextRow = Nothing
                 Else
-                    GetRowCool = rng.Areas(newArea).Rows(newRow)
+                    GetNextRow = rng.Areas(newArea).Rows(newRow)
                 End If
 
             Else
                 newArea = prevArea
                 newRow = prevRow + 1
-                GetRowCool = rng.Areas(newArea).Rows(newRow)
+                GetNextRow = rng.Areas(newArea).Rows(newRow)
             End If
         End If
 
@@ -120,7 +120,7 @@ Partial Module compute
         Polnota = sozp / sozt
     End Function
 
-    Public Function CopyDataOfAnalisys(ByRef rng_1 As Excel.Range, ByRef rng_2 As Excel.Range, ByRef names As Excel.Range, ByVal firstrow As Long, ByVal firstcolumn As Long)
+    Public Function CopyDataOfAnalysis(ByRef rng_1 As Excel.Range, ByRef rng_2 As Excel.Range, ByRef names As Excel.Range, ByVal firstrow As Long, ByVal firstcolumn As Long)
         Dim sh As Excel.Worksheet
         sh = uf7_10.sheetForDataOfResults
 

@@ -529,7 +529,7 @@ Partial Module compute
         GetEmptyRowColumnForDataForResult( _
             MaximumFromTwo(CountAllColumnsRangeOfFactors + CountAllColumnsRangeOfIndexes, 3), _
             FirstEmptyRow_, FirstEmptyColumn_)
-        CopyDataOfAnalisys(RangeOfIndexes, RangeOfFactors, RangeOfNames, _
+        CopyDataOfAnalysis(RangeOfIndexes, RangeOfFactors, RangeOfNames, _
             FirstEmptyRow_, FirstEmptyColumn_)
         SaveInfForDataForResult( _
             MaximumFromTwo(CountAllColumnsRangeOfFactors + CountAllColumnsRangeOfIndexes, 3), _

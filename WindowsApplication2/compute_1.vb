@@ -4,7 +4,7 @@ Module compute_1
     ''' This is module-level and shared by every loop; each loop resets it before scanning a row.
     ''' </summary>
     Public curNumNumbers As Long
-    Public Sub c()
+    Public Sub ComputeAlgorithm1()
 
         Dim currentIdWorkBook As Integer = xlApp2.ActiveSheet.Index, xlWS As Excel.Worksheet
         xlWS = xlApp2.ActiveSheet
@@ -72,14 +72,14 @@ Module compute_1
 
         Dim wst4 As Object = xlApp2.Worksheets(nowNumWS3)
 
-        Dim ddd As Long = uf4_7.GetNumVid()
+        Dim numVid As Long = uf4_7.GetNumVid()
 
         Dim wst, wst2, wst3, wst5, wstData As Object
         Dim xx As String
         Dim yx As String
 
         'матрица ДЛЯ ЛАМЕ, КРОМЕ МЕДИАННОЙ
-        If ddd <> 2 And ddd <> 1 Then
+        If numVid <> 2 And numVid <> 1 Then
 
             'заполняем лист логарифмами рангов и численностей
             i2 = i3
@@ -332,7 +332,7 @@ Module compute_1
             ' Solver settings belong to the active sheet, so "no" is activated before every run.
             wst4.Activate()
             If curNumNumbers > 0 Then
-                If ddd <> 2 And ddd <> 1 Then
+                If numVid <> 2 And numVid <> 1 Then
                     ' Calls the macro Module1.subVbaExecuteSolver, which must exist in a workbook
                     ' open in xlApp2. It gets this row's exponential SSr cell (column 6) and the
                     ' two exponential parameter cells (columns 4 and 5) on sheet "no". The
@@ -343,11 +343,11 @@ Module compute_1
                     ' becomes about 1.6487. Column 5 of "no" is the per-row result that is copied
                     ' into the result workbook in every mode.
                     wst4.Cells(i3 + q, 5).Value = Math.Exp(curA)
-                ElseIf ddd = 1 Then
+                ElseIf numVid = 1 Then
                     ' In mode 1 the result is 1 minus column 2 of the source row. Source row q + 5
                     ' lines up with row i3 + q here.
                     wst4.Cells(i3 + q, 5).Value = 1 - CDbl(NewWSWithDataForLame.Cells(q + 5, 2).Value)
-                ElseIf ddd = 2 Then
+                ElseIf numVid = 2 Then
                     ' Mode 2 writes column 3 divided by column 2 of the same source row into the
                     ' same column 5.
                     xlApp2.Worksheets(nowNumWS3).Cells(i3 + q, 5).Value = CDbl(NewWSWithDataForLame.Cells(q + 5, 3).Value) / CDbl(NewWSWithDataForLame.Cells(q + 5, 2).Value)
@@ -398,15 +398,15 @@ Module compute_1
             ReDim lastGroupRows(GetCountGroups() - 1)
             resultWorkSheet.Activate()
             resultWorkSheet.Cells(1, 1).EntireRow.Cells.Clear()
-            ddd = uf4_7.GetNumVid()
-            If ddd = 1 Then
+            numVid = uf4_7.GetNumVid()
+            If numVid = 1 Then
                 ' This is the header for the value column, placed one column past the extra
                 ' columns copied below. Its text depends on the mode.
                 resultWorkSheet.Cells(1, 1 + CountAllColumns(NewWSWithDataForLame.UsedRange) - CountAllColumns(newDataInNewWS) + 1).Value = "d_1"
-            ElseIf ddd = 0 Then
+            ElseIf numVid = 0 Then
                 resultWorkSheet.Cells(1, 1 + CountAllColumns(NewWSWithDataForLame.UsedRange) - CountAllColumns(newDataInNewWS) + 1).Value = "z"
             Else
-                resultWorkSheet.Cells(1, 1 + CountAllColumns(NewWSWithDataForLame.UsedRange) - CountAllColumns(newDataInNewWS) + 1).Value = "z_" & CStr(ddd)
+                resultWorkSheet.Cells(1, 1 + CountAllColumns(NewWSWithDataForLame.UsedRange) - CountAllColumns(newDataInNewWS) + 1).Value = "z_" & CStr(numVid)
             End If
             NewWSWithDataForLame.Activate()
             ' Copies the header row of the columns after the first dataCols + 1 so it starts at
@@ -540,15 +540,15 @@ Module compute_1
             resultWorkSheet.Name = "Результат"
             resultWorkSheet.Activate()
             resultWorkSheet.Cells(1, 1).EntireRow.Cells.Clear()
-            ddd = uf4_7.GetNumVid()
-            If ddd = 1 Then
+            numVid = uf4_7.GetNumVid()
+            If numVid = 1 Then
                 ' With no group-name column, everything sits one column to the left of the grouped
                 ' layout.
                 resultWorkSheet.Cells(1, 1 + CountAllColumns(NewWSWithDataForLame.UsedRange) - CountAllColumns(newDataInNewWS)).Value = "d_1"
-            ElseIf ddd = 0 Then
+            ElseIf numVid = 0 Then
                 resultWorkSheet.Cells(1, 1 + CountAllColumns(NewWSWithDataForLame.UsedRange) - CountAllColumns(newDataInNewWS)).Value = "z"
             Else
-                resultWorkSheet.Cells(1, 1 + CountAllColumns(NewWSWithDataForLame.UsedRange) - CountAllColumns(newDataInNewWS)).Value = "z_" & CStr(ddd)
+                resultWorkSheet.Cells(1, 1 + CountAllColumns(NewWSWithDataForLame.UsedRange) - CountAllColumns(newDataInNewWS)).Value = "z_" & CStr(numVid)
             End If
             NewWSWithDataForLame.Activate()
             xlApp.Range(NewWSWithDataForLame.Cells(i1, CountAllColumns(newDataInNewWS) + 2), NewWSWithDataForLame.Cells(i1, 2 + CountAllColumns(NewWSWithDataForLame.UsedRange) - 1)).Copy()
