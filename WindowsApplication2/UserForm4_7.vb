@@ -32,7 +32,7 @@ Public Class UserForm4_7
         If CurrentWorkSheet Is Nothing Then CurrentWorkSheet = xlApp.ActiveSheet
         If xlApp.ActiveSheet IsNot CurrentWorkSheet Then
             MsgBox("Выделите таблицу данных в листе с данными!" & _
-                   vbNewLine & "FIXME!!!", 0 + 16, "Ошибка")
+                   vbNewLine & "FIXME!!!", MsgBoxStyle.Critical, "Ошибка")
             CurrentWorkSheet.Activate()
             Exit Sub
         End If

@@ -85,7 +85,7 @@ Public Class UserForm7_10
         'XXX ДЕБИЛЬНЫЙ ЮЗЕР 3
         If xlApp.ActiveSheet IsNot CurrentWorkSheet Then
             MsgBox("Выделите таблицу данных в листе с данными!" & vbNewLine & _
-                    "FIXME!!!", 16, "Ошибка")
+                    "FIXME!!!", MsgBoxStyle.Critical, "Ошибка")
             CurrentWorkSheet.Activate()
             Exit Sub
         End If
